@@ -1,0 +1,65 @@
+Partial Class APEX_Firing_Software
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents FireTimeHeader As System.Windows.Forms.ColumnHeader
+    Friend WithEvents FireCueHeader As System.Windows.Forms.ColumnHeader
+    Friend WithEvents FireCaliberHeader As System.Windows.Forms.ColumnHeader
+    Friend WithEvents FireEffectHeader As System.Windows.Forms.ColumnHeader
+    Friend WithEvents PanelFireBorderBottom As System.Windows.Forms.Panel
+    Friend WithEvents PanelFireBorderLeft As System.Windows.Forms.Panel
+    Friend WithEvents PanelFireBorderTop As System.Windows.Forms.Panel
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents ButtonSkipAhead60 As System.Windows.Forms.Button
+    Friend WithEvents ButtonSkipAhead15 As System.Windows.Forms.Button
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+    Friend WithEvents ButtonCancelFiring As System.Windows.Forms.Button
+    Friend WithEvents ButtonPauseShow As System.Windows.Forms.Button
+    Friend WithEvents ButtonFireShow As System.Windows.Forms.Button
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents ButtonCancelSetTime As System.Windows.Forms.Button
+    Friend WithEvents LabelFireTime As System.Windows.Forms.Label
+    Friend WithEvents ButtonSetStartTime As System.Windows.Forms.Button
+    Friend WithEvents LabelFireTimeHeading As System.Windows.Forms.Label
+    Friend WithEvents SetFireTime As System.Windows.Forms.DateTimePicker
+    Friend WithEvents LabelFireTimeUnits As System.Windows.Forms.Label
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents LabelArmStatus As System.Windows.Forms.Label
+    Friend WithEvents ButtonDisarmModules As System.Windows.Forms.Button
+    Friend WithEvents ButtonArmModules As System.Windows.Forms.Button
+    Friend WithEvents TabPageContinuity As System.Windows.Forms.TabPage
+    Friend WithEvents ModuleDetailPanel As APEXApplication.DoubleBufferPanel
+    Friend WithEvents Splitter1 As System.Windows.Forms.Splitter
+    Friend WithEvents ModuleFlowLayoutPanel As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents PanelButtons As System.Windows.Forms.Panel
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents RadioBScriptCompResults As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioBContOnlyResults As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents ButtonIndModCont As System.Windows.Forms.Button
+    Friend WithEvents ButtonModOnly As System.Windows.Forms.Button
+    Friend WithEvents ButtonDiscrepancySummary As System.Windows.Forms.Button
+    Friend WithEvents ModulePanel1 As System.Windows.Forms.Panel
+    Friend WithEvents ModuleLabel As System.Windows.Forms.Label
+    Friend WithEvents ModulePictureBox As System.Windows.Forms.PictureBox
+    Friend WithEvents ButtonSysWideCont As System.Windows.Forms.Button
+    Friend WithEvents TabPageScript As System.Windows.Forms.TabPage
+    Friend WithEvents ShowScript As System.Windows.Forms.ListBox
+    Friend WithEvents ScriptMessageBox As System.Windows.Forms.ListBox
+    Friend WithEvents lblFileName As System.Windows.Forms.Label
+    Friend WithEvents SaveAsShowFile As System.Windows.Forms.Button
+    Friend WithEvents SaveShowFile As System.Windows.Forms.Button
+    Friend WithEvents EditScript As System.Windows.Forms.Button
+    Friend WithEvents ClearScript As System.Windows.Forms.Button
+    Friend WithEvents ShowErrors As System.Windows.Forms.ListBox
+    Friend WithEvents OpenShow As System.Windows.Forms.Button
+    Friend WithEvents PictureBoxLogo As System.Windows.Forms.PictureBox
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents LabelErrorDisplay As System.Windows.Forms.Label
+    Friend WithEvents PanelMiddleGroup As System.Windows.Forms.Panel
+    Friend WithEvents PanelForSeqAbort As System.Windows.Forms.Panel
+    Friend WithEvents ButtonSequenceAbort As System.Windows.Forms.Button
+    Friend WithEvents CheckBoxProtectSequenceCues As System.Windows.Forms.CheckBox
+    Friend WithEvents TimerTouchPanelDisplay As System.Windows.Forms.Timer
+    Friend WithEvents LabelTPStopwatchDisplay As System.Windows.Forms.Label
+
+End Class
