@@ -325,6 +325,123 @@ Partial Public Class APEX_Firing_Software
         End If
     End Sub
 
+    ''' <summary>
+    ''' Runs once typing in the effect text box has paused for one interval.
+    ''' </summary>
+    Private Sub TimerEffectFilter_Tick() Handles TimerEffectFilter.Tick
+        TimerEffectFilter.Stop()
+        PopulateDisableCuesList()
+    End Sub
+
+    ''' <summary>
+    ''' Lists every cue of the loaded show that matches all the filter boxes and whose effect
+    ''' contains the effect text, one row per pin, checked where that pin is disabled. The Tag holds
+    ''' "module,slat,pin" for the check handler.
+    ''' </summary>
+    Private Sub PopulateDisableCuesList()
+
+        Dim SlatCount As Integer
+        Dim PinCount As Integer
+        Dim SlatText As String
+        Dim CueRow As ListViewItem
+
+        If ThisShowFile.checkIfValid Then
+            ListViewDisableCues.BeginUpdate()
+            ListViewDisableCues.Items.Clear()
+
+            For i As Integer = 1 To 128
+                ' M32 pins are kept on slat 1, 32 of them; M144 has 12 slats and M156 13, of 12
+                ' pins each.
+                Select Case ShowFileModules(i).ModuleType
+                    Case "M32"
+                        SlatCount = 1
+                        PinCount = 32
+                    Case "M144"
+                        SlatCount = 12
+                        PinCount = 12
+                    Case "M156"
+                        SlatCount = 13
+                        PinCount = 12
+                    Case Else
+                        SlatCount = 0
+                End Select
+
+                For SelectSlat As Integer = 1 To SlatCount
+                    ' An M32 has no slat letter, so the slat filter is not applied to it.
+                    If ShowFileModules(i).ModuleType = "M32" Then
+                        SlatText = ""
+                    Else
+                        SlatText = SlatHeadingValues(SelectSlat - 1)
+                    End If
+                    For SelectPin As Integer = 1 To PinCount
+                        If ShowFileModules(i).CheckPinShowFile(SelectPin, SelectSlat) And _
+                        (ShowFileModules(i).GetPinArea(SelectPin, SelectSlat) = ComboBoxFilterArea.SelectedItem _
+                        Or ComboBoxFilterArea.SelectedItem = "<ALL>") And _
+                        (ShowFileModules(i).GetPinCaliber(SelectPin, SelectSlat) = ComboBoxFilterCaliber.SelectedItem _
+                        Or ComboBoxFilterCaliber.SelectedItem = "<ALL>") And _
+                        (i = Val(ComboBoxFilterModule.SelectedItem) _
+                        Or ComboBoxFilterModule.SelectedItem = "<ALL>") And _
+                        (SlatText = ComboBoxFilterSlat.SelectedItem Or SlatText = "" _
+                        Or ComboBoxFilterSlat.SelectedItem = "<ALL>") And _
+                        (SelectPin = Val(ComboBoxFilterPin.SelectedItem) _
+                        Or ComboBoxFilterPin.SelectedItem = "<ALL>") And _
+                        (ShowFileModules(i).GetPinEffect(SelectPin, SelectSlat) = ComboBoxFilterEffect.SelectedItem _
+                        Or ComboBoxFilterEffect.SelectedItem = " <ALL>") And _
+                        ShowFileModules(i).GetPinEffect(SelectPin, SelectSlat).IndexOf(TextBoxFilterEffect.Text, StringComparison.CurrentCultureIgnoreCase) >= 0 Then
+
+                            CueRow = New ListViewItem("")
+                            CueRow.SubItems.Add(ShowFileModules(i).GetPinArea(SelectPin, SelectSlat))
+                            CueRow.SubItems.Add(ShowFileModules(i).GetPinCaliber(SelectPin, SelectSlat))
+                            CueRow.SubItems.Add(CStr(i))
+                            CueRow.SubItems.Add(SlatText)
+                            CueRow.SubItems.Add(CStr(SelectPin))
+                            CueRow.SubItems.Add(ShowFileModules(i).GetPinEffect(SelectPin, SelectSlat))
+                            CueRow.Tag = i & "," & SelectSlat & "," & SelectPin
+                            CueRow.Checked = Not ShowFileModules(i).CheckPinEnabled(SelectPin, SelectSlat)
+                            ListViewDisableCues.Items.Add(CueRow)
+                        End If
+                    Next
+                Next
+            Next i
+
+            ListViewDisableCues.EndUpdate()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' A checked row disables its cue's pin and an unchecked row enables it again.
+    ''' </summary>
+    Private Sub ListViewDisableCues_ItemChecked(sender As Object, e As ItemCheckedEventArgs) Handles ListViewDisableCues.ItemChecked
+        Dim CueData() As String = e.Item.Tag.ToString.Split(",")
+        If e.Item.Checked Then
+            ShowFileModules(CInt(CueData(0))).DisablePin(CByte(CueData(2)), CByte(CueData(1)))
+        Else
+            ShowFileModules(CInt(CueData(0))).EnablePin(CByte(CueData(2)), CByte(CueData(1)))
+        End If
+    End Sub
+
+    Private Sub ButtonEnableAll_Click(sender As Object, e As EventArgs) Handles ButtonEnableAll.Click
+        For Each CueRow As ListViewItem In ListViewDisableCues.Items
+            CueRow.Checked = False
+        Next
+    End Sub
+
+    Private Sub ButtonDisableAll_Click(sender As Object, e As EventArgs) Handles ButtonDisableAll.Click
+        For Each CueRow As ListViewItem In ListViewDisableCues.Items
+            CueRow.Checked = True
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Fits the cue panel to the Tools tab, between the tool panels above it and the About label
+    ''' below it, and the cue list to the panel below the filter boxes.
+    ''' </summary>
+    Private Sub DisablePanelResize()
+        PanelDisable.Size = New Size(TabPageTools.ClientSize.Width - PanelDisable.Left - 9, LabelAbout.Top - PanelDisable.Top - 2)
+        ListViewDisableCues.Size = New Size(PanelDisable.ClientSize.Width - 2 * ListViewDisableCues.Left, _
+                                            PanelDisable.ClientSize.Height - ListViewDisableCues.Top - ListViewDisableCues.Left)
+    End Sub
+
 #End Region
 
 End Class

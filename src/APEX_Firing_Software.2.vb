@@ -6,10 +6,6 @@ Partial Public Class APEX_Firing_Software
 
 #Region "Initialization Sub"
     Public Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' This CLSID is created as a COM object and cast to WMPLib.WindowsMediaPlayer, for both
-        ' the show player and the test player.
-        Dim newGuid As New Guid("6BF52A52-394A-11D3-B153-00C04F79FAA6")
-
         InitializeModuleControls() 'This sub is in the Module Panel Detail Code section at the bottom of the code
         ThisHardware = New Hardware
 
@@ -20,13 +16,13 @@ Partial Public Class APEX_Firing_Software
             ConnectedModules(i) = New Modules.ApexModule()
         Next
 
-        'Music Setup
-        Player = CType(Activator.CreateInstance(System.Type.GetTypeFromCLSID(newGuid)), WMPLib.WindowsMediaPlayer)
+        'Music Setup: new players for the show and for the test music, as the fields make them
+        Player = New WMPLib.WindowsMediaPlayer
         Player.enabled = True
         ' Stopped right away so the player starts idle until a show's music URL is assigned.
         Player.controls.stop()
 
-        TestMusicPlayer = CType(Activator.CreateInstance(System.Type.GetTypeFromCLSID(newGuid)), WMPLib.WindowsMediaPlayer)
+        TestMusicPlayer = New WMPLib.WindowsMediaPlayer
         TestMusicPlayer.enabled = True
         TestMusicPlayer.controls.stop()
 
@@ -466,11 +462,11 @@ Partial Public Class APEX_Firing_Software
         Next
         ' The players are replaced with fresh ones, so no music from the cleared show stays
         ' loaded.
-        Player = CType(Activator.CreateInstance(System.Type.GetTypeFromCLSID(New Guid("6BF52A52-394A-11D3-B153-00C04F79FAA6"))), WMPLib.WindowsMediaPlayer)
+        Player = New WMPLib.WindowsMediaPlayer
         Player.enabled = True
         Player.controls.stop()
 
-        TestMusicPlayer = CType(Activator.CreateInstance(System.Type.GetTypeFromCLSID(New Guid("6BF52A52-394A-11D3-B153-00C04F79FAA6"))), WMPLib.WindowsMediaPlayer)
+        TestMusicPlayer = New WMPLib.WindowsMediaPlayer
         TestMusicPlayer.enabled = True
         TestMusicPlayer.controls.stop()
 

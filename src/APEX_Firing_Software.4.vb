@@ -40,9 +40,9 @@ Partial Public Class APEX_Firing_Software
         SelectedModule = ConnectedModules(ModuleNumber)
         Dim ShowFileModule As Object
 
-        ' The comparison with the show file applies only to a FileResult. Any other result type
-        ' takes the connection-only branch below.
-        If SelectedContResultType = ContResultType.FileResult Then
+        ' The comparison with the show file applies only to WithScriptCompare. Any other result
+        ' type takes the connection-only branch below.
+        If SelectedContResultType = WithScriptCompare Then
             'First make sure we've got the module type correct, otherwise exit sub.
             If ShowFileModules(ModuleNumber).ModuleType <> ConnectedModules(ModuleNumber).ModuleType Then Exit Sub
 
@@ -145,7 +145,7 @@ Partial Public Class APEX_Firing_Software
                     ' 6, column 1 is pin 9.
                     Dim PinCounter As Integer = 1
 
-                    For Slat = 0 To 12
+                    For Slat As Integer = 0 To 12
 
                         ' M32 has no slat headings, so every heading cell is hidden.
                         PinsPanelArray(Slat, 0).Visible = False

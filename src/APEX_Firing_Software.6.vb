@@ -286,11 +286,11 @@ Partial Public Class APEX_Firing_Software
         End If
     End Sub
 
-    Private Sub Player_MediaError(sender As Object)
+    Private Sub Player_MediaError(sender As Object) Handles Player.MediaError
         MsgBox("Cannot play media file.", MsgBoxStyle.Exclamation)
     End Sub
 
-    Private Sub Player_PlayStateChange(NewState As Integer)
+    Private Sub Player_PlayStateChange(NewState As Integer) Handles Player.PlayStateChange
         ' 8 is the media-ended play state. The display timer is stopped before the modal message
         ' box because timers still tick while it is open.
         If NewState.Equals(8) Then                          'Music completed

@@ -324,10 +324,10 @@ Partial Public Class APEX_Firing_Software
         If minutes = 60 Then minutes = 0
         LabelTestMusicPlayTime.Text = hours.ToString("00") + ":" + minutes.ToString("00") + ":" + seconds.ToString("00")
     End Sub
-    Private Sub TestMusicPlayer_MediaError(sender As Object)
+    Private Sub TestMusicPlayer_MediaError(sender As Object) Handles TestMusicPlayer.MediaError
         MsgBox("Cannot play media file.", MsgBoxStyle.Exclamation)
     End Sub
-    Private Sub Player_TestMusicPlayerStateChange(ByVal NewState As Integer)
+    Private Sub Player_TestMusicPlayerStateChange(ByVal NewState As Integer) Handles TestMusicPlayer.PlayStateChange
         'This sub tracks changes in playback state and sets GUI accordingly.
         Select Case NewState.Equals(8)
             Case True

@@ -117,7 +117,7 @@ Public Class Hardware
     'Read/Write Device
     '---------------------------------------------
     Declare Function FT_Read Lib "FTD2XX.DLL" (ByVal lngHandle As Integer, ByVal lpszBuffer As String, ByVal lngBufferSize As Integer, ByRef lngBytesReturned As Integer) As Integer
-    Declare Function FT_Write Lib "FTD2XX.DLL" (ByVal lngHandle As Integer, ByVal lpszBuffer As String, ByVal lngBufferSize As Integer, ByRef lngBytesWritten As Integer) As Integer
+    Declare Function FT_Write Lib "FTD2XX.DLL" (ByVal lngHandle As Integer, ByVal lpszBuffer As Byte(), ByVal lngBufferSize As Integer, ByRef lngBytesWritten As Integer) As Integer
     '---------------------------------------------
     'Configuration Options
     '---------------------------------------------
@@ -295,10 +295,11 @@ Skip:
         'This doesn't return a value
         'If Transmit fails it's likely due to low module battery
         On Error GoTo Skip
-        ' Declare passes the String as ANSI, one byte per character, so the byte count equals Len.
+        ' The String goes out as Latin-1 bytes, one byte per character and Chr(0) included, so the
+        ' byte count equals Len.
         lngTXAmt = Len(strWriteBuffer)
         lngBytesWritten = 0
-        lngStatus = FT_Write(lngHandle, strWriteBuffer, lngTXAmt, lngBytesWritten)
+        lngStatus = FT_Write(lngHandle, System.Text.Encoding.GetEncoding(28591).GetBytes(strWriteBuffer), lngTXAmt, lngBytesWritten)
         ' Failures are only recorded in strUSB_Error and strUSB_ErrorPlace; callers are not told.
         If lngStatus <> OK Then
             strUSB_ErrorPlace = "Write Failed"

@@ -221,7 +221,7 @@ Public Module Showfilereader
                                     ' The slot for this module number holds the module object.
                                     ' Fire lines later set pins on it, and BuildClusterFireString
                                     ' reads its type and pin states.
-                                    APEX_Firing_Software.ShowFileModules.Item(CInt(moduleNumberStr)) = tempM32
+                                    APEX_Firing_Software.ShowFileModules(CInt(moduleNumberStr)) = tempM32
 
                                     tempM32 = Nothing
 
@@ -233,7 +233,7 @@ Public Module Showfilereader
 
                                 Case "M144"
                                     Dim tempM144 As New Modules.M144
-                                    APEX_Firing_Software.ShowFileModules.Item(CInt(moduleNumberStr)) = tempM144
+                                    APEX_Firing_Software.ShowFileModules(CInt(moduleNumberStr)) = tempM144
 
                                     tempM144 = Nothing
 
@@ -245,7 +245,7 @@ Public Module Showfilereader
 
                                 Case "M156"
                                     Dim tempM156 As New Modules.M156
-                                    APEX_Firing_Software.ShowFileModules.Item(CInt(moduleNumberStr)) = tempM156
+                                    APEX_Firing_Software.ShowFileModules(CInt(moduleNumberStr)) = tempM156
 
                                     tempM156 = Nothing
 
@@ -571,16 +571,16 @@ Public Module Showfilereader
 
                         Select Case tempModuleType2.ToUpper
                             Case "M32"
-                                APEX_Firing_Software.ShowFileModules.Item(CInt(tempFireLine.ModuleNumber)).SetShowFilePin(tempFireLine.Pin, 1)
-                                APEX_Firing_Software.ShowFileModules.Item(CInt(tempFireLine.ModuleNumber)).SetShowPinAreaCaliberEffect(AreaCheck, CaliberCheck, EffectCheck, tempFireLine.Pin, 1)
+                                APEX_Firing_Software.ShowFileModules(CInt(tempFireLine.ModuleNumber)).SetShowFilePin(tempFireLine.Pin, 1)
+                                APEX_Firing_Software.ShowFileModules(CInt(tempFireLine.ModuleNumber)).SetShowPinAreaCaliberEffect(AreaCheck, CaliberCheck, EffectCheck, tempFireLine.Pin, 1)
                             Case "M144"
                                 ' Asc of the lowercase slat minus 96 turns a letter into a slat
                                 ' number: "a" gives 1 and "c" gives 3.
-                                APEX_Firing_Software.ShowFileModules.Item(CInt(tempFireLine.ModuleNumber)).SetShowFilePin(tempFireLine.Pin, Asc(tempFireLine.Slat.ToString.ToLower) - 96)
-                                APEX_Firing_Software.ShowFileModules.Item(CInt(tempFireLine.ModuleNumber)).SetShowPinAreaCaliberEffect(AreaCheck, CaliberCheck, EffectCheck, tempFireLine.Pin, Asc(tempFireLine.Slat.ToString.ToLower) - 96)
+                                APEX_Firing_Software.ShowFileModules(CInt(tempFireLine.ModuleNumber)).SetShowFilePin(tempFireLine.Pin, Asc(tempFireLine.Slat.ToString.ToLower) - 96)
+                                APEX_Firing_Software.ShowFileModules(CInt(tempFireLine.ModuleNumber)).SetShowPinAreaCaliberEffect(AreaCheck, CaliberCheck, EffectCheck, tempFireLine.Pin, Asc(tempFireLine.Slat.ToString.ToLower) - 96)
                             Case "M156"
-                                APEX_Firing_Software.ShowFileModules.Item(CInt(tempFireLine.ModuleNumber)).SetShowFilePin(tempFireLine.Pin, Asc(tempFireLine.Slat.ToString.ToLower) - 96)
-                                APEX_Firing_Software.ShowFileModules.Item(CInt(tempFireLine.ModuleNumber)).SetShowPinAreaCaliberEffect(AreaCheck, CaliberCheck, EffectCheck, tempFireLine.Pin, Asc(tempFireLine.Slat.ToString.ToLower) - 96)
+                                APEX_Firing_Software.ShowFileModules(CInt(tempFireLine.ModuleNumber)).SetShowFilePin(tempFireLine.Pin, Asc(tempFireLine.Slat.ToString.ToLower) - 96)
+                                APEX_Firing_Software.ShowFileModules(CInt(tempFireLine.ModuleNumber)).SetShowPinAreaCaliberEffect(AreaCheck, CaliberCheck, EffectCheck, tempFireLine.Pin, Asc(tempFireLine.Slat.ToString.ToLower) - 96)
 
                         End Select
 

@@ -1,0 +1,3 @@
+Public Class frmContDiscrepancy
+
+End Class

@@ -1,0 +1,3 @@
+Public Class frmScriptEditor
+
+End Class
