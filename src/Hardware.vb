@@ -295,11 +295,11 @@ Skip:
         'This doesn't return a value
         'If Transmit fails it's likely due to low module battery
         On Error GoTo Skip
-        ' The String goes out as Latin-1 bytes, one byte per character and Chr(0) included, so the
-        ' byte count equals Len.
+        ' The String goes out as bytes of the ANSI code page that Chr uses, one byte per character
+        ' and Chr(0) included, so the byte count equals Len.
         lngTXAmt = Len(strWriteBuffer)
         lngBytesWritten = 0
-        lngStatus = FT_Write(lngHandle, System.Text.Encoding.GetEncoding(28591).GetBytes(strWriteBuffer), lngTXAmt, lngBytesWritten)
+        lngStatus = FT_Write(lngHandle, System.Text.Encoding.GetEncoding(Globalization.CultureInfo.CurrentCulture.TextInfo.ANSICodePage).GetBytes(strWriteBuffer), lngTXAmt, lngBytesWritten)
         ' Failures are only recorded in strUSB_Error and strUSB_ErrorPlace; callers are not told.
         If lngStatus <> OK Then
             strUSB_ErrorPlace = "Write Failed"
