@@ -100,7 +100,7 @@ Public Module Modules
                 End If
             Next
             ContPerformed = True
-            APEX_Firing_Software.ThisHardware.PowerOffModule(ModNum)
+            APEX_Firing_Software.ThisHardware.PowerOffModule(ModNum + 127)
         End Sub
         ''' <summary>
         ''' ModuleNumber is passed in rather than looked up, so it must be the same ConnectedModules
@@ -197,7 +197,7 @@ Public Module Modules
                 Next
             Next
             ContPerformed = True
-            APEX_Firing_Software.ThisHardware.PowerOffModule(ModNum)
+            APEX_Firing_Software.ThisHardware.PowerOffModule(ModNum + 127)
         End Sub
         ''' <summary>
         ''' Selects the slat with command 0, then fires the pin line (PinNumber + 62) with command
@@ -295,7 +295,7 @@ Public Module Modules
                 Next
             Next
             ContPerformed = True
-            APEX_Firing_Software.ThisHardware.PowerOffModule(ModNum)
+            APEX_Firing_Software.ThisHardware.PowerOffModule(ModNum + 127)
         End Sub
         Public Overrides Sub FireCue(ByVal PinNumber As Byte, ByVal ModuleNumber As Integer, Optional ByVal SlatNumber As Byte = 1)
             APEX_Firing_Software.ThisHardware.TransmitUSB(Chr(ModuleNumber + 127) & Chr(SlatNumber) & Chr(0))

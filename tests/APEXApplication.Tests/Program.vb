@@ -1,3 +1,4 @@
+Imports System.Linq
 Imports APEXApplication
 
 ''' <summary>
@@ -80,3 +81,33 @@ Friend Module Program
     End Function
 
 End Module
+
+''' <summary>
+''' Answers each message box that the program opens, as the user at the screen would, and keeps its
+''' text (read from the msgbox_text field of Mono's message box form) in Messages.
+''' </summary>
+Friend Class MessageBoxAnswerer
+    Implements IDisposable
+
+    Public ReadOnly Messages As New List(Of String)
+    Private ReadOnly Answer As DialogResult
+    Private WithEvents Answering As New Timer With {.Interval = 20}
+
+    Public Sub New(ByVal Answer As DialogResult)
+        Me.Answer = Answer
+        Answering.Start()
+    End Sub
+
+    Private Sub Answering_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Answering.Tick
+        For Each Box As Form In Application.OpenForms.Cast(Of Form).ToArray()
+            If Box.Modal And Box.DialogResult = DialogResult.None Then
+                Messages.Add(CStr(Box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Box)))
+                Box.DialogResult = Answer
+            End If
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Answering.Dispose()
+    End Sub
+End Class
