@@ -1,3 +1,4 @@
+Imports System.Linq
 Imports APEXApplication
 
 Public Class ShowScriptTests
@@ -59,6 +60,19 @@ Public Class ShowScriptTests
         Assert.True(Show.checkIfValid)
         Assert.True(Show.isWarnings)
         Assert.Equal("WARNING on line 10: This is a repeat cue.  This is allowed, but warning provided in case this was unintentional.", Assert.Single(Show.ErrorList))
+    End Sub
+
+    <Fact>
+    Public Sub EditScriptShowsTheScriptAndItsErrors()
+        APEXApplication.My.MyProject.Forms.frmScriptEditor = Nothing
+        Dim Main = OpenShow(BaseScript & "1,6in,5,,10,00:00:01:00,X")
+
+        Main.EditScript.PerformClick()
+
+        Dim Editor = APEXApplication.My.MyProject.Forms.frmScriptEditor
+        Assert.True(Editor.Visible)
+        Assert.Equal((BaseScript & "1,6in,5,,10,00:00:01:00,X" & vbLf).Split(vbLf), Editor.txtEditScript.Lines)
+        Assert.Equal({"Error on line 9: Caliber is not valid"}, Editor.showErrors.Items.Cast(Of String))
     End Sub
 
     <Fact>

@@ -1,0 +1,88 @@
+Imports System.Linq
+Imports APEXApplication
+
+Public Class ToolsTests
+
+    Private Const Cues As String =
+        "1,3in,5,,10,00:00:01:00,Red Peony" & vbLf &
+        "2,Cake,7,c,4,00:00:02:00,Blue Comet" & vbLf &
+        "2,Cake,7,c,6,00:00:02:00,Blue Comet" & vbLf &
+        "1,3in,9,m,12,00:00:03:00,Gold Willow"
+
+    Private Shared Function OpenShowOnToolsTab() As APEX_Firing_Software
+        Dim Main = OpenShow(BaseScript & Cues)
+        Main.TabControl1.SelectedTab = Main.TabPageTools
+        Return Main
+    End Function
+
+    ''' <summary>The listed cues as "module slat pin", in order.</summary>
+    Private Shared Function ListedCues(ByVal Main As APEX_Firing_Software) As String()
+        Return Main.ListViewDisableCues.Items.Cast(Of ListViewItem).
+            Select(Function(Row) Row.SubItems(3).Text & " " & Row.SubItems(4).Text & " " & Row.SubItems(5).Text).
+            OrderBy(Function(Cue) Cue).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub ToolsTabListsEveryCueOfTheShow()
+        Dim Main = OpenShowOnToolsTab()
+
+        Assert.Equal({"5  10", "7 C 4", "7 C 6", "9 M 12"}, ListedCues(Main))
+        Dim Row = Main.ListViewDisableCues.Items.Cast(Of ListViewItem).Single(Function(r) r.SubItems(3).Text = "9")
+        Assert.Equal({"Front", "3in", "Gold Willow"}, {Row.SubItems(1).Text, Row.SubItems(2).Text, Row.SubItems(6).Text})
+        Assert.False(Row.Checked)
+    End Sub
+
+    <Fact>
+    Public Sub DisabledCuesAreLeftOutOfFiringUntilEnabledAgain()
+        Dim Main = OpenShowOnToolsTab()
+        Dim Show = Main.ThisShowFile
+        Dim ModuleFiveCue As String = Chr(132) & Chr(72) & Chr(2)
+
+        Main.ComboBoxFilterModule.SelectedItem = "7"
+        Assert.Equal({"7 C 4", "7 C 6"}, ListedCues(Main))
+        Main.ButtonDisableAll.PerformClick()
+
+        Assert.False(Main.ShowFileModules(7).CheckPinEnabled(4, 3))
+        Assert.Equal("", Show.FireSeries(1).BuildClusterFireString())
+        Assert.Equal(ModuleFiveCue, Show.FireSeries(0).BuildClusterFireString())
+        Main.TabControl1.SelectedTab = Main.TabPageFire
+        Assert.Equal({"00:00:01:00", "DISABLED", "DISABLED", "00:00:03:00"}, Main.ListViewFireCueInfo.Items.Cast(Of ListViewItem).Select(Function(r) r.Text))
+
+        Main.TabControl1.SelectedTab = Main.TabPageTools
+        Main.ButtonEnableAll.PerformClick()
+        Assert.Equal(Chr(134) & Chr(77) & Chr(0) & Chr(134) & Chr(66) & Chr(0) &
+                     Chr(134) & Chr(77) & Chr(0) & Chr(134) & Chr(68) & Chr(2), Show.FireSeries(1).BuildClusterFireString())
+    End Sub
+
+    <Fact>
+    Public Sub EffectTextNarrowsTheListOnceTypingPauses()
+        Dim Main = OpenShowOnToolsTab()
+
+        Main.TextBoxFilterEffect.Text = "comet"
+
+        Assert.Equal(4, Main.ListViewDisableCues.Items.Count)
+        Assert.True(PumpUntil(Function() Main.ListViewDisableCues.Items.Count = 2))
+        Assert.Equal({"7 C 4", "7 C 6"}, ListedCues(Main))
+    End Sub
+
+    <Fact>
+    Public Sub TestMusicPlaysFromTheStartTimePausesAndReportsTheEnd()
+        Dim Music As String = Path.Combine(Path.GetTempPath(), "apex-test-3s.wav")
+        ShowScriptTests.WriteSilentWav(Music, 3)
+        Dim Main = OpenShow(BaseScript.Replace("REM,test show", "music," & Music) & Cues)
+        Main.TabControl1.SelectedTab = Main.TabPageTools
+        Main.SetTestMusicTime.Value = New DateTime(2006, 1, 29, 0, 0, 2)
+
+        Using Boxes As New MessageBoxAnswerer(DialogResult.OK)
+            Main.ButtonTMPlay.PerformClick()
+            Assert.True(PumpUntil(Function() Main.LabelTestMusicPlayTime.Text = "00:00:02"))
+            Main.ButtonTMPause.PerformClick()
+            Assert.Equal(New TimeSpan(0, 0, 2), Main.SetTestMusicTime.Value.TimeOfDay)
+
+            Main.ButtonTMPlay.PerformClick()
+            Assert.True(PumpUntil(Function() Boxes.Messages.Contains("End of Music has been reached")))
+        End Using
+        Assert.True(Main.SetTestMusicTime.Visible)
+    End Sub
+
+End Class
