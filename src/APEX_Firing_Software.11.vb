@@ -434,9 +434,11 @@ Partial Public Class APEX_Firing_Software
 
     ''' <summary>
     ''' Fits the cue panel to the Tools tab, between the tool panels above it and the About label
-    ''' below it, and the cue list to the panel below the filter boxes.
+    ''' below it, and the cue list to the panel below the filter boxes. Mono misplaces the anchored
+    ''' About label, so it is put back in the bottom right corner of the tab first.
     ''' </summary>
     Private Sub DisablePanelResize()
+        LabelAbout.Location = New Point(TabPageTools.ClientSize.Width - LabelAbout.Width - 9, TabPageTools.ClientSize.Height - LabelAbout.Height - 2)
         PanelDisable.Size = New Size(TabPageTools.ClientSize.Width - PanelDisable.Left - 9, LabelAbout.Top - PanelDisable.Top - 2)
         ListViewDisableCues.Size = New Size(PanelDisable.ClientSize.Width - 2 * ListViewDisableCues.Left, _
                                             PanelDisable.ClientSize.Height - ListViewDisableCues.Top - ListViewDisableCues.Left)
