@@ -485,7 +485,7 @@ Partial Public Class frmSequenceBuilder
 
             Case Is = "M156", "M144"
                 ' Prevent processing of clicks on non-existent connections (off screen)
-                If tempApex.Slats.GetUpperBound(0) + 1 > 12 Or tempApex.Slats.GetUpperBound(1) > 12 Then Exit Sub
+                If SlatNumber + 1 > tempApex.Pins.GetUpperBound(0) Or SlatLetter > tempApex.Pins.GetUpperBound(1) Then Exit Sub
                 ' Clicking a heading cell adds all 12 pins of that slat in order. With AutoDelay
                 ' on, each pin is followed by a delay, e.g. 24 items per slat.
                 If SlatLetter = 0 Then

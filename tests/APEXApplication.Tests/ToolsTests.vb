@@ -66,6 +66,29 @@ Public Class ToolsTests
     End Sub
 
     <Fact>
+    Public Sub SequenceBuilderAddsClickedPinsAndDelaysToTheSequence()
+        Dim Main = StartMainForm()
+        APEXApplication.My.MyProject.Forms.frmSequenceBuilder = Nothing
+        Main.TabControl1.SelectedTab = Main.TabPageTools
+        Main.ButtonSeqBuilder.PerformClick()
+        Dim Builder = APEXApplication.My.MyProject.Forms.frmSequenceBuilder
+        Builder.TextBoxAddModNum.Text = "7"
+        Builder.ComboBoxAddModType.SelectedItem = "M144"
+        Builder.ButtonAddModule.PerformClick()
+
+        Builder.SequenceClickHandler(Builder.FLPSequenceLabels.Controls.Cast(Of Label).First(Function(l) CInt(l.Tag) = 1), EventArgs.Empty)
+        Builder.ProcessModuleClick("7")
+        Builder.ProcessPinClick("C,4,2")
+        Builder.TextBoxAddDelay.Text = "1.5"
+        Builder.ButtonAddDelay.PerformClick()
+
+        Dim Events = Main.SequencesArray(1).SequenceEvents
+        Assert.Equal({"Fire Event 7 M144 C 2 4 0", "Delay 0 NA A 0 0 1.5"},
+                     Events.Select(Function(e) String.Join(" ", e.EventType, e.ModNum, e.ModType, e.Slat, e.SlatNumber, e.Pin, e.DelayTime)))
+        Assert.Equal({"Fire: M144 7-C-4", "Delay: 1.5 seconds"}, Builder.FLPLoadedSequence.Controls.Cast(Of Control).Select(Function(b) b.Text))
+    End Sub
+
+    <Fact>
     Public Sub TestMusicPlaysFromTheStartTimePausesAndReportsTheEnd()
         Dim Music As String = Path.Combine(Path.GetTempPath(), "apex-test-3s.wav")
         ShowScriptTests.WriteSilentWav(Music, 3)
