@@ -16,7 +16,7 @@ Partial Public Class APEX_Firing_Software
             ConnectedModules(i) = New Modules.ApexModule()
         Next
 
-        'Music Setup: new players for the show and for the test music, as the fields make them
+        'Music Setup
         Player = New WMPLib.WindowsMediaPlayer
         Player.enabled = True
         ' Stopped right away so the player starts idle until a show's music URL is assigned.
