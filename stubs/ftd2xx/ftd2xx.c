@@ -200,28 +200,28 @@ int FT_Close(int handle)
     return OK;
 }
 
-static int settings(int handle)
+static int handle_status(int handle)
 {
     return opened && handle == 1 ? OK : INVALID_HANDLE;
 }
 
-int FT_SetBaudRate(int handle, int baud) { (void)baud; return settings(handle); }
+int FT_SetBaudRate(int handle, int baud) { (void)baud; return handle_status(handle); }
 int FT_SetDataCharacteristics(int handle, unsigned char bits, unsigned char stop, unsigned char parity)
-{ (void)bits; (void)stop; (void)parity; return settings(handle); }
+{ (void)bits; (void)stop; (void)parity; return handle_status(handle); }
 int FT_SetFlowControl(int handle, int flow, unsigned char xon, unsigned char xoff)
-{ (void)flow; (void)xon; (void)xoff; return settings(handle); }
-int FT_SetTimeouts(int handle, int read_ms, int write_ms) { (void)read_ms; (void)write_ms; return settings(handle); }
+{ (void)flow; (void)xon; (void)xoff; return handle_status(handle); }
+int FT_SetTimeouts(int handle, int read_ms, int write_ms) { (void)read_ms; (void)write_ms; return handle_status(handle); }
 
 int FT_Purge(int handle, int mask)
 {
     (void)mask;
     reply = -1;
-    return settings(handle);
+    return handle_status(handle);
 }
 
 int FT_GetStatus(int handle, int *rx, int *tx, int *events)
 {
-    if (settings(handle) != OK || !load())
+    if (handle_status(handle) != OK || !load())
         return IO_ERROR;
     *rx = reply >= 0;
     *tx = *events = 0;
@@ -230,7 +230,7 @@ int FT_GetStatus(int handle, int *rx, int *tx, int *events)
 
 int FT_GetModemStatus(int handle, int *status)
 {
-    if (settings(handle) != OK || !load())
+    if (handle_status(handle) != OK || !load())
         return IO_ERROR;
     *status = pickle_closed ? 24704 : 24576;
     return OK;
@@ -240,7 +240,7 @@ int FT_Write(int handle, const char *buffer, int length, int *written)
 {
     const unsigned char *b = (const unsigned char *)buffer;
     int i;
-    if (settings(handle) != OK || !load())
+    if (handle_status(handle) != OK || !load())
         return IO_ERROR;
     reply = -1;
     for (i = 0; i + 3 <= length; i += 3)
@@ -251,7 +251,7 @@ int FT_Write(int handle, const char *buffer, int length, int *written)
 
 int FT_Read(int handle, char *buffer, int length, int *read)
 {
-    if (settings(handle) != OK)
+    if (handle_status(handle) != OK)
         return IO_ERROR;
     *read = 0;
     if (length >= 1 && reply >= 0) {

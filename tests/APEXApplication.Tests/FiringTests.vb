@@ -19,7 +19,7 @@ Public Class FiringTests
     ''' <summary>A show of four cues to two seconds of music, on the Fire Show tab.</summary>
     Private Function OpenShowToFire() As APEX_Firing_Software
         Dim Music As String = Path.Combine(Path.GetTempPath(), "apex-test-2s.wav")
-        ShowScriptTests.WriteSilentWav(Music, 2)
+        WriteSilentWav(Music, 2)
         Dim Main = OpenShow(BaseScript.Replace("REM,test show", "music," & Music) & Cues)
         Main.TabControl1.SelectedTab = Main.TabPageFire
         Return Main

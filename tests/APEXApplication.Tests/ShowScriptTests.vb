@@ -89,24 +89,4 @@ Public Class ShowScriptTests
         Assert.Single(Show.FireSeries(0).FireEvents)
     End Sub
 
-    ''' <summary>A mono 8-bit .wav of the given length at 8000 samples a second.</summary>
-    Friend Shared Sub WriteSilentWav(ByVal FileName As String, ByVal Seconds As Integer)
-        Using Writer As New BinaryWriter(File.Create(FileName))
-            Dim DataSize As Integer = 8000 * Seconds
-            Writer.Write(Text.Encoding.ASCII.GetBytes("RIFF"))
-            Writer.Write(36 + DataSize)
-            Writer.Write(Text.Encoding.ASCII.GetBytes("WAVEfmt "))
-            Writer.Write(16)
-            Writer.Write(CShort(1))     'PCM
-            Writer.Write(CShort(1))     'mono
-            Writer.Write(8000)          'sample rate
-            Writer.Write(8000)          'byte rate
-            Writer.Write(CShort(1))     'block align
-            Writer.Write(CShort(8))     'bits per sample
-            Writer.Write(Text.Encoding.ASCII.GetBytes("data"))
-            Writer.Write(DataSize)
-            Writer.Write(New Byte(DataSize - 1) {})
-        End Using
-    End Sub
-
 End Class

@@ -91,7 +91,7 @@ Public Class ToolsTests
     <Fact>
     Public Sub TestMusicPlaysFromTheStartTimePausesAndReportsTheEnd()
         Dim Music As String = Path.Combine(Path.GetTempPath(), "apex-test-3s.wav")
-        ShowScriptTests.WriteSilentWav(Music, 3)
+        WriteSilentWav(Music, 3)
         Dim Main = OpenShow(BaseScript.Replace("REM,test show", "music," & Music) & Cues)
         Main.TabControl1.SelectedTab = Main.TabPageTools
         Main.SetTestMusicTime.Value = New DateTime(2006, 1, 29, 0, 0, 2)
