@@ -380,11 +380,11 @@ Partial Public Class APEX_Firing_Software
                         (ShowFileModules(i).GetPinCaliber(SelectPin, SelectSlat) = ComboBoxFilterCaliber.SelectedItem _
                         Or ComboBoxFilterCaliber.SelectedItem = "<ALL>") And _
                         (i = Val(ComboBoxFilterModule.SelectedItem) _
-                        Or ComboBoxFilterModule.SelectedItem = "<ALL>") And _
+                        Or CStr(ComboBoxFilterModule.SelectedItem) = "<ALL>") And _
                         (SlatText = ComboBoxFilterSlat.SelectedItem Or SlatText = "" _
                         Or ComboBoxFilterSlat.SelectedItem = "<ALL>") And _
                         (SelectPin = Val(ComboBoxFilterPin.SelectedItem) _
-                        Or ComboBoxFilterPin.SelectedItem = "<ALL>") And _
+                        Or CStr(ComboBoxFilterPin.SelectedItem) = "<ALL>") And _
                         (ShowFileModules(i).GetPinEffect(SelectPin, SelectSlat) = ComboBoxFilterEffect.SelectedItem _
                         Or ComboBoxFilterEffect.SelectedItem = " <ALL>") And _
                         ShowFileModules(i).GetPinEffect(SelectPin, SelectSlat).IndexOf(TextBoxFilterEffect.Text, StringComparison.CurrentCultureIgnoreCase) >= 0 Then

@@ -304,6 +304,7 @@ Partial Public Class APEX_Firing_Software
             Me.FireInfoCurrentCue = 0                       'Reset Fire Info Current Cue number to 0
             Me.Player.controls.currentPosition = 0          'Reset music position to 0
             Me.JustFired = 0                                'Reset just fired flag to 0
+            Me.FiringComplete = 0                           'Reset firing complete flag to 0
             Me.PriorFireClusterDelay = 0                    'Reset prior fire cluster delay to 0
             TabPageFire_Selected()                          'Update Fire Info Window
             ' DisarmModules shows its own prompts before FiringInProgress is cleared.
@@ -494,14 +495,16 @@ Partial Public Class APEX_Firing_Software
         TotalSeconds = ((Me.SetFireTime.Value.Hour * 3600) + (Me.SetFireTime.Value.Minute * 60) + (Me.SetFireTime.Value.Second))
 
         'Finds the next unfired cue
+        Dim PriorCue As Integer = Me.CurrentCue
         Me.CurrentCue = 0
         ' The scan runs through FireSeries in order for the first cue whose FireFrame is not
         ' before the chosen time, and a cue exactly on that frame is kept for firing. 00:02:05 is
-        ' 125 s, which is frame 3750. If the time is past the last cue, the message is shown and
-        ' neither the list nor the player position is changed.
+        ' 125 s, which is frame 3750. If the time is past the last cue, the message is shown and the
+        ' current cue, the list and the player position stay as they were.
         While TotalSeconds * 30 > ThisShowFile.FireSeries(CurrentCue).FireFrame
             'If the cue is the last cue, there are no cues to fire, so show an error.
             If Me.CurrentCue = ThisShowFile.FireSeries.Count - 1 Then
+                Me.CurrentCue = PriorCue
                 MsgBox("The selected start time is past the last cue's fire time.", MsgBoxStyle.Exclamation)
                 Exit Sub
             End If
@@ -594,10 +597,12 @@ Partial Public Class APEX_Firing_Software
         Dim TotalSeconds As Double = Me.Player.controls.currentPosition + 15
 
         'Match time to appropriate current cue
+        Dim PriorCue As Integer = Me.CurrentCue
         Me.CurrentCue = 0
         While TotalSeconds * 30 > ThisShowFile.FireSeries(CurrentCue).FireFrame
             'Prevents the user from skipping to the end of the show
             If Me.CurrentCue = ThisShowFile.FireSeries.Count - 1 Then
+                Me.CurrentCue = PriorCue
                 MsgBox("Skip ahead exceeds the last cue's fire time.", MsgBoxStyle.Exclamation)
                 Exit Sub
             End If
@@ -618,10 +623,12 @@ Partial Public Class APEX_Firing_Software
         Dim TotalSeconds As Double = Me.Player.controls.currentPosition + 60
 
         'Match time to appropriate current cue
+        Dim PriorCue As Integer = Me.CurrentCue
         Me.CurrentCue = 0
         While TotalSeconds * 30 > ThisShowFile.FireSeries(CurrentCue).FireFrame
             'Prevents the user from skipping to the end of the show
             If Me.CurrentCue = ThisShowFile.FireSeries.Count - 1 Then
+                Me.CurrentCue = PriorCue
                 MsgBox("Skip ahead exceeds the last cue's fire time.", MsgBoxStyle.Exclamation)
                 Exit Sub
             End If

@@ -56,21 +56,41 @@ Public Class FiringTests
         Assert.Empty(CimLogLines())
     End Sub
 
+    Private ReadOnly WholeShow As String() = {"arm 5", "arm 7", "arm 9",
+                                              "fire 5 - 10", "fire 7 c 4", "fire 7 c 6", "fire 9 m 12",
+                                              "disarm 5", "disarm 7", "disarm 9"}
+
     <Fact>
-    Public Sub FireShowFiresEachClusterToTheMusicThenDisarms()
+    Public Sub FireShowFiresEachClusterToTheMusicThenDisarmsShowAfterShow()
+        Dim Main = OpenShowToFire()
+
+        For Show As Integer = 1 To 2
+            WriteBus(Bus)
+            Using Boxes As New MessageBoxAnswerer(DialogResult.Yes)
+                Main.ButtonArmModules.PerformClick()
+                Main.ButtonFireShow.PerformClick()
+                Assert.True(PumpUntil(Function() CimLogLines().Contains("disarm 9")))
+                Assert.Contains("Show firing complete.", Boxes.Messages)
+            End Using
+            Assert.Equal(WholeShow, CimLogLines())
+            Assert.Equal("Fire With Music", Main.ButtonFireShow.Text)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub RefusedSkipAheadLeavesTheLaterCuesToFire()
         WriteBus(Bus)
         Dim Main = OpenShowToFire()
 
         Using Boxes As New MessageBoxAnswerer(DialogResult.Yes)
             Main.ButtonArmModules.PerformClick()
             Main.ButtonFireShow.PerformClick()
+            Assert.True(PumpUntil(Function() CimLogLines().Contains("fire 5 - 10")))
+            Main.ButtonSkipAhead15.PerformClick()
             Assert.True(PumpUntil(Function() CimLogLines().Contains("disarm 9")))
-            Assert.Contains("Show firing complete.", Boxes.Messages)
+            Assert.Contains("Skip ahead exceeds the last cue's fire time.", Boxes.Messages)
         End Using
-        Assert.Equal({"arm 5", "arm 7", "arm 9",
-                      "fire 5 - 10", "fire 7 c 4", "fire 7 c 6", "fire 9 m 12",
-                      "disarm 5", "disarm 7", "disarm 9"}, CimLogLines())
-        Assert.Equal("Fire With Music", Main.ButtonFireShow.Text)
+        Assert.Equal(WholeShow, CimLogLines())
     End Sub
 
     <Fact>

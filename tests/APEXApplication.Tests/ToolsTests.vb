@@ -55,6 +55,22 @@ Public Class ToolsTests
     End Sub
 
     <Fact>
+    Public Sub ModuleAndPinFiltersListTheirCuesWhateverTheItemType()
+        Dim Main = OpenShowOnToolsTab()
+
+        ' With an area chosen, the module box holds Integers.
+        Main.ComboBoxFilterArea.SelectedItem = "Front"
+        Main.ComboBoxFilterModule.SelectedItem = 9
+        Assert.Equal({"9 M 12"}, ListedCues(Main))
+
+        ' The pin box always holds Integers.
+        Main.ComboBoxFilterArea.SelectedItem = "<ALL>"
+        Main.ComboBoxFilterModule.SelectedItem = "7"
+        Main.ComboBoxFilterPin.SelectedItem = 6
+        Assert.Equal({"7 C 6"}, ListedCues(Main))
+    End Sub
+
+    <Fact>
     Public Sub EffectTextNarrowsTheListOnceTypingPauses()
         Dim Main = OpenShowOnToolsTab()
 
