@@ -259,6 +259,10 @@ Partial Public Class APEX_Firing_Software
         ' does nothing.
         If SelectedContResultType = 1 Then
             strInfo = ""
+            ' On an M32 the pin number comes from the grid position. Column 5
+            ' holds pins 1-8 and each later column adds 8, so column 6, row 3
+            ' is pin 11.
+            intPinNum = ((Convert.ToInt32(strValues(2)) - 5) * 8) + Convert.ToInt32(strValues(1))
 
             ' Every matching fire event is appended, so a pin with several cues lists all of them
             ' in one message.
@@ -295,10 +299,6 @@ Partial Public Class APEX_Firing_Software
                                               & vbNewLine
                                 End If
                             Case "M32"
-                                ' On an M32 the pin number comes from the grid position. Column 5
-                                ' holds pins 1-8 and each later column adds 8, so column 6, row 3
-                                ' is pin 11.
-                                intPinNum = ((Convert.ToInt32(strValues(2)) - 5) * 8) + Convert.ToInt32(strValues(1))
                                 If Convert.ToInt32(fireevent.Pin) = intPinNum Then
                                     i = fireevent.FireFrame \ (30 * 60 * 60)
                                     j = (fireevent.FireFrame Mod (30 * 60 * 60)) \ (30 * 60)
@@ -333,7 +333,7 @@ Partial Public Class APEX_Firing_Software
                 ElseIf ShowFileModules(SelectedModule).ModuleType = "M32" Then
                     strInfo = "The loaded .SHO file does not contain a cue for" & vbCrLf _
                     & "  Module: " & SelectedModule & _
-                              ", Pin: " & strValues(1)
+                              ", Pin: " & intPinNum
                 Else
                     strInfo = "Unexpected Error: Flash powder has corrupted my circuits."
                 End If

@@ -136,7 +136,11 @@ Partial Public Class APEX_Firing_Software
                     frmProgressStatus.Refresh()
                     ThisHardware.ModulesContinuity()
                     ConnectedModules(SelectedModule).TestContinuity()
+                    ' DrawModules clears the selection, so the tested module is selected again.
+                    Dim TestedModule As Integer = SelectedModule
                     DrawModules()
+                    SelectedModule = TestedModule
+                    ModulePanelArray(SelectedModule).BorderStyle = BorderStyle.Fixed3D
                 Else
                     frmProgressStatus.ProgressBar.Maximum = TPSequenceLimit
                     frmProgressStatus.ProgressBar.Value = 30
@@ -407,7 +411,7 @@ Partial Public Class APEX_Firing_Software
                             ' Disabled cues show "DISABLED" in the time column and a light blue
                             ' background instead of a fire time.
                             ListViewFireCueInfo.Items.Add("DISABLED")
-                            ListViewFireCueInfo.Items(iCounter).SubItems.Add("Mod #" & FireEvent.ModuleNumber & "  " & FireEvent.Slat & " " & FireEvent.Pin)
+                            ListViewFireCueInfo.Items(iCounter).SubItems.Add("Mod #" & FireEvent.ModuleNumber & " - " & FireEvent.Pin)
                             ListViewFireCueInfo.Items.Item(iCounter).SubItems.Add(FireEvent.Caliber)
                             ListViewFireCueInfo.Items.Item(iCounter).SubItems.Add(FireEvent.Effect)
                             ListViewFireCueInfo.Items.Item(iCounter).BackColor = Color.LightBlue

@@ -161,7 +161,7 @@ Partial Public Class APEX_Firing_Software
                                 ' An M32 event is a single three-character command and needs no
                                 ' separate slat command.
                                 FireModAddrString = Chr(ModuleNumber + 127) & Chr(RowColumnData + 62) & Chr(2)
-                                ConnectedModules(ModuleNumber).ClearConnectedPin(CurrentPin, 1)
+                                ConnectedModules(ModuleNumber).ClearConnectedPin(RowColumnData, 1)
                         End Select
 
                         'Add fire command to list.

@@ -420,7 +420,8 @@ Public Module Showfilereader
                     Try
                         If String.IsNullOrEmpty(currentLine(3)) Then 'currentLine(3) = Slat 
                             ' An empty slat becomes "a" so that Convert.ToChar below does not
-                            ' throw. An M32 cue still stores Nothing as its slat.
+                            ' throw. An M32 cue still stores Nothing as its slat, so the repeat
+                            ' check below leaves the slat out for an M32.
                             currentLine(3) = "a" 'assign 'a' as slat place holder for all types of modules in the Event for showfilesmade before boolean migration
                         End If
 
@@ -432,7 +433,7 @@ Public Module Showfilereader
                                 ' A repeat of module, slat and pin anywhere earlier in the show is
                                 ' only a warning and leaves isValid alone. A slat longer than one
                                 ' character makes Convert.ToChar throw, which rejects the line.
-                                If Convert.ToInt32(currentLine(2)) = i.ModuleNumber And Convert.ToChar(currentLine(3)) = i.Slat And Convert.ToInt32(currentLine(4)) = i.Pin Then
+                                If Convert.ToInt32(currentLine(2)) = i.ModuleNumber And (Convert.ToChar(currentLine(3)) = i.Slat Or tempModuleType2.ToUpper = "M32") And Convert.ToInt32(currentLine(4)) = i.Pin Then
 
                                     ErrorList.Add("WARNING on line " & lineNumber & ": This is a repeat cue.  This is allowed, but warning provided in case this was unintentional.")
                                     isWarnings = True

@@ -43,6 +43,39 @@ Public Class ContinuityTests
     End Sub
 
     <Fact>
+    Public Sub ConnectedModuleTestFindsTheModulesWithoutTestingPins()
+        WriteBus(Bus)
+        Dim Main = StartMainForm()
+        Main.TabControl1.SelectedTab = Main.TabPageContinuity
+
+        Main.ButtonModOnly.PerformClick()
+
+        Assert.Equal({"M32", "M144", "M156", "M32", "NA"}, {5, 7, 9, 11, 6}.Select(Function(i) Main.ConnectedModules(i).ModuleType))
+        Assert.False(Main.ConnectedModules(5).ContPerformed)
+    End Sub
+
+    <Fact>
+    Public Sub SingleModuleContinuityThenPinClickNamesTheM32Pin()
+        WriteBus(Bus)
+        Dim Main = OpenShow(BaseScript & "1,3in,5,,10,00:00:01:00,Red Peony")
+        Main.TabControl1.SelectedTab = Main.TabPageContinuity
+        Main.RadioBScriptCompResults.Checked = True
+
+        Using Boxes As New MessageBoxAnswerer(DialogResult.Yes)
+            Main.ProcessClickedModule("5", Main, EventArgs.Empty)
+            ' Column 7, row 1 of the M32's grid is pin 17, which holds no cue.
+            Main.DisplayPinCueInfo("G,1,7")
+            Assert.Equal({"Continuity has not yet been performed for the selected Module." & vbCrLf & vbCrLf & "Perform Continuity Test on this module?",
+                          "Are you sure you want to perform a continuity test on module 5?",
+                          "The loaded .SHO file does not contain a cue for" & vbCrLf & "  Module: 5, Pin: 17"}, Boxes.Messages)
+        End Using
+        Dim M32 = DirectCast(Main.ConnectedModules(5), Modules.M32)
+        Assert.True(M32.ContPerformed)
+        Assert.Equal({True, False, True}, {1, 2, 10}.Select(Function(p) M32.Pins(p).Connected))
+        Assert.False(Main.ConnectedModules(7).ContPerformed)
+    End Sub
+
+    <Fact>
     Public Sub DiscrepancySummaryListsWhatScriptAndModulesDisagreeOn()
         WriteBus(Bus)
         APEXApplication.My.MyProject.Forms.frmContDiscrepancy = Nothing

@@ -103,6 +103,8 @@ Public Class FiringTests
         End Using
         WriteBus(Bus)
         Main.SequencesArray(1).NewSequenceEvent("Fire Event", 9, "M156", "M", 12, 12, 0)
+        ' An M32 event keeps the pin's grid column and row: column 6, row 2 is pin 10.
+        Main.SequencesArray(1).NewSequenceEvent("Fire Event", 5, "M32", "", 6, 2, 0)
         Main.TabControl1.SelectedTab = Main.TabPageTouchPanel
         Dim SequenceLabel As Label = Main.FLPSequenceLabels.Controls.Cast(Of Label).First(Function(l) CInt(l.Tag) = 1)
         Assert.True(SequenceLabel.Visible)
@@ -113,12 +115,13 @@ Public Class FiringTests
             Main.TPProcessClickedModule("7")
             Main.TPFirePinCue("C,4,2")
             Main.SequenceClickHandler(SequenceLabel, EventArgs.Empty)
-            Assert.True(PumpUntil(Function() CimLogLines().Length = 5))
+            Assert.True(PumpUntil(Function() CimLogLines().Length = 6))
 
             Main.ButtonTPDisarm.PerformClick()
         End Using
         Assert.False(Main.TouchPanelArmed)
-        Assert.Equal({"arm 5", "arm 7", "arm 9", "fire 7 c 4", "fire 9 m 12", "disarm 5", "disarm 7", "disarm 9"}, CimLogLines())
+        Assert.Equal({"arm 5", "arm 7", "arm 9", "fire 7 c 4", "fire 9 m 12", "fire 5 - 10", "disarm 5", "disarm 7", "disarm 9"}, CimLogLines())
+        Assert.False(DirectCast(Main.ConnectedModules(5), Modules.M32).Pins(10).Connected)
     End Sub
 
     <Fact>

@@ -66,6 +66,8 @@ Friend Module Program
         If Main.ThisShowFile.checkIfValid Then Main.PopulateFilterAreaBox()
         Main.DrawModules()
         Main.EditScript.Visible = True
+        Main.SaveShowFile.Visible = True
+        Main.ClearScript.Visible = True
         Return Main
     End Function
 

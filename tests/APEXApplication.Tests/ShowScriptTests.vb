@@ -51,15 +51,43 @@ Public Class ShowScriptTests
         Assert.Contains(Expected, Show.ErrorList)
     End Sub
 
-    <Fact>
-    Public Sub RepeatCueIsOnlyAWarning()
+    <Theory>
+    <InlineData("7,c,4")>
+    <InlineData("5,,10")>
+    Public Sub RepeatCueIsOnlyAWarning(ByVal Cue As String)
         Dim Show = OpenShow(BaseScript &
-            "1,3in,7,c,4,00:00:01:00,Red Peony" & vbLf &
-            "1,3in,7,c,4,00:00:02:00,Red Peony").ThisShowFile
+            "1,3in," & Cue & ",00:00:01:00,Red Peony" & vbLf &
+            "1,3in," & Cue & ",00:00:02:00,Red Peony").ThisShowFile
 
         Assert.True(Show.checkIfValid)
         Assert.True(Show.isWarnings)
         Assert.Equal("WARNING on line 10: This is a repeat cue.  This is allowed, but warning provided in case this was unintentional.", Assert.Single(Show.ErrorList))
+    End Sub
+
+    <Fact>
+    Public Sub SaveWritesTheLoadedScriptBackToItsFile()
+        Dim Main = OpenShow(BaseScript & "1,3in,5,,10,00:00:01:00,Red Peony")
+        Main.ThisShowFile.TextFile.Add("REM,saved")
+
+        Using Boxes As New MessageBoxAnswerer(DialogResult.OK)
+            Main.SaveShowFile.PerformClick()
+            Assert.Equal({"Currently loaded .sho file will be overwritten.", "File successfully saved."}, Boxes.Messages)
+        End Using
+        Assert.Equal((BaseScript & "1,3in,5,,10,00:00:01:00,Red Peony" & vbLf & "REM,saved").Split(vbLf), File.ReadAllLines(Main.ThisShowFile.FileName))
+    End Sub
+
+    <Fact>
+    Public Sub ClearScriptReturnsTheFormToItsStartState()
+        Dim Main = OpenShow(BaseScript & "1,3in,5,,10,00:00:01:00,Red Peony")
+
+        Main.ClearScript.PerformClick()
+
+        Assert.False(Main.ThisShowFile.checkIfValid)
+        Assert.Empty(Main.ThisShowFile.FireSeries)
+        Assert.Equal("NA", Main.ShowFileModules(5).ModuleType)
+        Assert.False(Main.EditScript.Visible Or Main.SaveShowFile.Visible Or Main.ClearScript.Visible)
+        Assert.True(Main.ScriptMessageBox.Visible)
+        Assert.Equal("Click the ""Open Show File"" button if you would like to open a .SHO file.", Main.ScriptMessageBox.Items(0))
     End Sub
 
     <Fact>

@@ -36,17 +36,21 @@ Public Class ToolsTests
     Public Sub DisabledCuesAreLeftOutOfFiringUntilEnabledAgain()
         Dim Main = OpenShowOnToolsTab()
         Dim Show = Main.ThisShowFile
-        Dim ModuleFiveCue As String = Chr(132) & Chr(72) & Chr(2)
+        Dim ModuleNineCue As String = Chr(136) & Chr(87) & Chr(0) & Chr(136) & Chr(74) & Chr(2)
 
+        Main.ComboBoxFilterModule.SelectedItem = "5"
+        Main.ButtonDisableAll.PerformClick()
         Main.ComboBoxFilterModule.SelectedItem = "7"
         Assert.Equal({"7 C 4", "7 C 6"}, ListedCues(Main))
         Main.ButtonDisableAll.PerformClick()
 
         Assert.False(Main.ShowFileModules(7).CheckPinEnabled(4, 3))
         Assert.Equal("", Show.FireSeries(1).BuildClusterFireString())
-        Assert.Equal(ModuleFiveCue, Show.FireSeries(0).BuildClusterFireString())
+        Assert.Equal("", Show.FireSeries(0).BuildClusterFireString())
+        Assert.Equal(ModuleNineCue, Show.FireSeries(2).BuildClusterFireString())
         Main.TabControl1.SelectedTab = Main.TabPageFire
-        Assert.Equal({"00:00:01:00", "DISABLED", "DISABLED", "00:00:03:00"}, Main.ListViewFireCueInfo.Items.Cast(Of ListViewItem).Select(Function(r) r.Text))
+        Assert.Equal({"DISABLED", "DISABLED", "DISABLED", "00:00:03:00"}, Main.ListViewFireCueInfo.Items.Cast(Of ListViewItem).Select(Function(r) r.Text))
+        Assert.Equal("Mod #5 - 10", Main.ListViewFireCueInfo.Items(0).SubItems(1).Text)
 
         Main.TabControl1.SelectedTab = Main.TabPageTools
         Main.ButtonEnableAll.PerformClick()
@@ -102,6 +106,42 @@ Public Class ToolsTests
         Assert.Equal({"Fire Event 7 M144 C 2 4 0", "Delay 0 NA A 0 0 1.5"},
                      Events.Select(Function(e) String.Join(" ", e.EventType, e.ModNum, e.ModType, e.Slat, e.SlatNumber, e.Pin, e.DelayTime)))
         Assert.Equal({"Fire: M144 7-C-4", "Delay: 1.5 seconds"}, Builder.FLPLoadedSequence.Controls.Cast(Of Control).Select(Function(b) b.Text))
+    End Sub
+
+    <Fact>
+    Public Sub ModuleSwapMovesTheCuesToAnUnusedModuleOnly()
+        Dim Main = OpenShowOnToolsTab()
+        Main.ComboBoxModA.SelectedItem = "# 5 Type: M32"
+        Main.TextBoxModNumB.Text = "12"
+        Main.ComboBoxModBType.SelectedItem = "M32"
+
+        Using Boxes As New MessageBoxAnswerer(DialogResult.OK)
+            Main.ButtonModSwap.PerformClick()
+            Main.ComboBoxModA.SelectedItem = "# 12 Type: M32"
+            Main.TextBoxModNumB.Text = "7"
+            Main.ButtonModSwap.PerformClick()
+            Assert.Equal({"Module Swap Complete!" & vbCrLf & vbCrLf & "Change will be reflected in Continuity and Show Firing",
+                          "Entered Module B is already a used module in the loaded Show File." & vbCrLf & vbCrLf & "Module swap was NOT executed."}, Boxes.Messages)
+        End Using
+        Assert.Equal({"NA", "M32", "M144"}, {5, 12, 7}.Select(Function(i) Main.ShowFileModules(i).ModuleType))
+        Assert.True(Main.ShowFileModules(12).CheckPinShowFile(10, 1))
+        Assert.Equal(12, Main.ThisShowFile.FireSeries(0).FireEvents(0).ModuleNumber)
+        Assert.Equal({"12", "M32"}, Main.ThisShowFile.Modules(0).Take(2))
+    End Sub
+
+    <Fact>
+    Public Sub AboutLabelOpensTheAboutBoxWithNameAndVersion()
+        Dim Main = StartMainForm()
+        APEXApplication.My.MyProject.Forms.APEXAboutBox = Nothing
+        Main.TabControl1.SelectedTab = Main.TabPageTools
+
+        ' A label has no PerformClick; OnClick raises its Click event as a mouse click does.
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Main.LabelAbout, {EventArgs.Empty})
+
+        Dim About = APEXApplication.My.MyProject.Forms.APEXAboutBox
+        Assert.True(About.Visible)
+        Assert.Equal("APEX Firing Software", About.LabelProductName.Text)
+        Assert.Equal("Version " & GetType(APEX_Firing_Software).Assembly.GetName().Version.ToString(), About.LabelVersion.Text)
     End Sub
 
     <Fact>
