@@ -111,7 +111,7 @@ Partial Public Class APEX_Firing_Software
         Next
         ' Panels are hidden and their images cleared first. Only modules given an image below
         ' become visible again.
-        For intModuleIndex = 0 To 127
+        For intModuleIndex = 0 To 128
             ModulePanelArray(intModuleIndex).Visible = False
             ModulePanelArray(intModuleIndex).BackgroundImage = Nothing
         Next

@@ -303,6 +303,7 @@ Partial Public Class APEX_Firing_Software
             Me.FireInfoClearedCue = 0                       'Reset Fire Info Cleared Cue number to 0
             Me.FireInfoCurrentCue = 0                       'Reset Fire Info Current Cue number to 0
             Me.Player.controls.currentPosition = 0          'Reset music position to 0
+            Me.LabelFireTime.Text = "00:00:00"              'Reset Fire Time Display to 0
             Me.JustFired = 0                                'Reset just fired flag to 0
             Me.FiringComplete = 0                           'Reset firing complete flag to 0
             Me.PriorFireClusterDelay = 0                    'Reset prior fire cluster delay to 0

@@ -167,9 +167,9 @@ Partial Public Class APEX_Firing_Software
 
         TPModuleFlowLayoutPanel.SuspendLayout()
 
-        For ModNum As Integer = 0 To 127
+        For ModNum As Integer = 0 To 128
 
-            ' Panels 0 to 127 are reset here, while the loop below reads modules 1 to 128.
+            ' Every panel that the loop below can draw is reset here, so a module that left stays hidden.
             TPModulePanelArray(ModNum).Visible = False
 
             TPModulePanelArray(ModNum).BackgroundImage = Nothing

@@ -804,6 +804,7 @@ Partial Class APEX_Firing_Software
         Me.LabelAbout.Size = New System.Drawing.Size(191, 27)
         Me.LabelAbout.TabIndex = 5
         Me.LabelAbout.Text = "About APEX Firing Software"
+        Me.LabelAbout.UseCompatibleTextRendering = True
         'Panel2
         Me.Panel2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.Panel2.Controls.Add(Me.ComboBoxModBType)

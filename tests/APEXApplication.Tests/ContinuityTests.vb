@@ -44,14 +44,21 @@ Public Class ContinuityTests
 
     <Fact>
     Public Sub ConnectedModuleTestFindsTheModulesWithoutTestingPins()
-        WriteBus(Bus)
+        WriteBus(Bus & vbLf & "module 128 M144")
         Dim Main = StartMainForm()
         Main.TabControl1.SelectedTab = Main.TabPageContinuity
 
         Main.ButtonModOnly.PerformClick()
 
-        Assert.Equal({"M32", "M144", "M156", "M32", "NA"}, {5, 7, 9, 11, 6}.Select(Function(i) Main.ConnectedModules(i).ModuleType))
+        Assert.Equal({"M32", "M144", "M156", "M32", "NA", "M144"}, {5, 7, 9, 11, 6, 128}.Select(Function(i) Main.ConnectedModules(i).ModuleType))
         Assert.False(Main.ConnectedModules(5).ContPerformed)
+        Dim Panel128 As Control = Main.ModuleFlowLayoutPanel.Controls(128)
+        Assert.True(Panel128.Visible)
+
+        ' Module 128 leaves the bus: its panel goes with it.
+        WriteBus(Bus)
+        Main.ButtonModOnly.PerformClick()
+        Assert.False(Panel128.Visible)
     End Sub
 
     <Fact>

@@ -62,6 +62,7 @@ Public Class FiringTests
 
     <Fact>
     Public Sub FireShowFiresEachClusterToTheMusicThenDisarmsShowAfterShow()
+        WriteBus(Bus)
         Dim Main = OpenShowToFire()
 
         For Show As Integer = 1 To 2
@@ -74,6 +75,7 @@ Public Class FiringTests
             End Using
             Assert.Equal(WholeShow, CimLogLines())
             Assert.Equal("Fire With Music", Main.ButtonFireShow.Text)
+            Assert.Equal("00:00:00", Main.LabelFireTime.Text)
         Next
     End Sub
 
