@@ -329,7 +329,7 @@ Partial Public Class APEX_Firing_Software
                         FileArray = MyReader.ReadFields()                       'read the line into the filearray
                         ThisShowFile.processTextFile(FileArray, lineNumber)     'Verify the line
                     Catch ex As Microsoft.VisualBasic.FileIO.MalformedLineException
-                        ShowErrors.Items.Add("Line " & ex.Message & " is invalid")
+                        ShowErrors.Items.Add("Line " & ex.LineNumber & " is invalid")
                     End Try
                 Loop
             End Using
@@ -345,7 +345,7 @@ Partial Public Class APEX_Firing_Software
                         ThisShowFile.TextFile.Add(AddLine)                  ' add the line to the .sho's textfile
                         ShowScript.Items.Add(lineNumber & ":" & ControlChars.Tab & AddLine)     ' add the line to the show script listbox
                     Catch ex As Microsoft.VisualBasic.FileIO.MalformedLineException
-                        ShowErrors.Items.Add("Line " & ex.Message & " is invalid")
+                        ShowErrors.Items.Add("Line " & ex.LineNumber & " is invalid")
                     End Try
                 Loop
             End Using
@@ -401,6 +401,9 @@ Partial Public Class APEX_Firing_Software
     ''' Copies the loaded text and its errors into the editor form before showing it.
     ''' </summary>
     Private Sub EditScript_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EditScript.Click
+        ' An editor that is still open is refilled, not added to.
+        frmScriptEditor.txtEditScript.Clear()
+        frmScriptEditor.showErrors.Items.Clear()
         'copy the information from the show file to the show script Edit form
         For Each l As String In ThisShowFile.TextFile
             frmScriptEditor.txtEditScript.AppendText(l & vbCrLf)

@@ -44,7 +44,11 @@ Partial Public Class APEX_Firing_Software
         ' type takes the connection-only branch below.
         If SelectedContResultType = WithScriptCompare Then
             'First make sure we've got the module type correct, otherwise exit sub.
-            If ShowFileModules(ModuleNumber).ModuleType <> ConnectedModules(ModuleNumber).ModuleType Then Exit Sub
+            ' The panel stays hidden, but its layout is resumed so that later draws lay it out.
+            If ShowFileModules(ModuleNumber).ModuleType <> ConnectedModules(ModuleNumber).ModuleType Then
+                ModuleDetailPanel.ResumeLayout()
+                Exit Sub
+            End If
 
             Select Case ShowFileModules(ModuleNumber).ModuleType
                 Case Is = "M156"
@@ -55,6 +59,7 @@ Partial Public Class APEX_Firing_Software
                     ShowFileModule = New Modules.M32
                 Case Is = "NA"
                     ' A show file entry of type NA has no pins to compare, so nothing is drawn.
+                    ModuleDetailPanel.ResumeLayout()
                     Exit Sub
             End Select
             ShowFileModule = ShowFileModules(ModuleNumber)

@@ -110,8 +110,8 @@ Partial Public Class APEX_Firing_Software
             frmProgressStatus.Close()
 
             DrawModules()
-            TimerCIMConnection.Start()
         End If
+        TimerCIMConnection.Start()
     End Sub
 
     Private Sub ButtonIndModCont_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonIndModCont.Click

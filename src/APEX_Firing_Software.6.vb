@@ -121,10 +121,10 @@ Partial Public Class APEX_Firing_Software
                                            "Would you like to re-attempt module disarming?", MsgBoxStyle.YesNo Or MsgBoxStyle.Critical)
                         'If user chooses to re-attempt, retry disarming modules. Otherwise, set system to disarmed state
                         If SystemErr = 6 Then           'If system was unable to disarm and user wishes to retry, disarm again
-                            ' 6 is the Yes answer. The retry runs this method again through the
-                            ' button's click handler, and Exit Sub leaves the state changes and
-                            ' the timer restart to that inner run.
-                            Me.ButtonDisarmModules.PerformClick()
+                            ' 6 is the Yes answer. The retry runs this method again, also while
+                            ' the Disarm button is hidden, and Exit Sub leaves the state changes
+                            ' and the timer restart to that inner run.
+                            DisarmModules()
                             Exit Sub
                         End If
                     End If
@@ -168,12 +168,14 @@ Partial Public Class APEX_Firing_Software
         If ThisHardware.CheckComms = False Then
             MsgBox("Connection to CIM failed. Trying to reconnect, but not starting the show.", MsgBoxStyle.Exclamation)
             ThisHardware.OpenConnection()
+            TimerCIMConnection.Start()
             Exit Sub
         Else
             'Check for closed pickle switch.  If open, start show is aborted
             PickleSwitchStatus = ThisHardware.PickleSwitchCheck()
             If PickleSwitchStatus = False Then
                 MsgBox("Pickle switch is open.  Unable to start show.", MsgBoxStyle.Exclamation)
+                TimerCIMConnection.Start()
                 Exit Sub
             End If
         End If
@@ -221,7 +223,10 @@ Partial Public Class APEX_Firing_Software
             Me.ButtonFireShow.Text = "Firing in Progress" 'Change Fire button label
             Me.LabelFireTimeHeading.Text = "Current Fire Time" 'Change Show Start Time Label to Current Fire Time Label
 
-            Me.ListViewFireCueInfo.Items.Item(0).BackColor = Color.Gold 'Set background color of current position line
+            ' On a resume the current row is already gold.
+            If Me.CurrentCue = 0 Then Me.ListViewFireCueInfo.Items.Item(0).BackColor = Color.Gold 'Set background color of current position line
+        Else
+            TimerCIMConnection.Start()
         End If
 
     End Sub

@@ -249,8 +249,8 @@ Partial Public Class APEX_Firing_Software
         SequencesArray(SelectedSequence).FiringInProgress = True
 
         ' When the sequence starts with a delay, its own stopwatch restarts here so the delay
-        ' counts from this click. A sequence with no events fails on index 0.
-        If SequencesArray(SelectedSequence).SequenceEvents(0).EventType = "Delay" Then
+        ' counts from this click. A sequence with no events is ended by the next fire tick.
+        If SequencesArray(SelectedSequence).NumberofEvents > 0 AndAlso SequencesArray(SelectedSequence).SequenceEvents(0).EventType = "Delay" Then
             SequencesArray(SelectedSequence).TimeSinceLastFire.Reset()
             SequencesArray(SelectedSequence).TimeSinceLastFire.Start()
         End If
@@ -350,6 +350,7 @@ Partial Public Class APEX_Firing_Software
                     LabelTPArmStatus.BackColor = Color.Transparent
                     Me.Refresh()
 
+                    TimerCIMConnection.Start()
                     Return
 
                 End If

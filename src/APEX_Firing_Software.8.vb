@@ -143,6 +143,10 @@ Partial Public Class APEX_Firing_Software
 
         End If
 
+        ' A protected sequenced cue, or a module of no known type, leaves commandString empty:
+        ' nothing is queued and the clock is left alone.
+        If commandString = "" Then Exit Sub
+
         TPFireCommands.Add(commandString)
 
         ' Only the first fire starts the stopwatch and display timer. Later fires leave the

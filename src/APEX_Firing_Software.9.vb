@@ -397,7 +397,8 @@ Partial Public Class APEX_Firing_Software
 
                 ComboBoxModBType.Focus()
                 ModBType = ComboBoxModBType.SelectedItem.ToString
-                ModBAddr = TextBoxModNumB.Text.ToString
+                ' "$" and "," pass the key filter; text that is no number is refused below as 0.
+                If IsNumeric(TextBoxModNumB.Text) Then ModBAddr = TextBoxModNumB.Text.ToString Else ModBAddr = 0
 
                 'First, check that input for module address # is valid (between 1 and 128)
                 If ModBAddr < 1 Or ModBAddr > 128 Then

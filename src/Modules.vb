@@ -200,11 +200,12 @@ Public Module Modules
             APEX_Firing_Software.ThisHardware.PowerOffModule(ModNum + 127)
         End Sub
         ''' <summary>
-        ''' Selects the slat with command 0, then fires the pin line (PinNumber + 62) with command
-        ''' 2.
+        ''' Selects the slat line (SlatNumber + 74, as in the continuity test) with command 0, then
+        ''' fires the pin line (PinNumber + 62) with command 2.
         ''' </summary>
         Public Overrides Sub FireCue(ByVal PinNumber As Byte, ByVal ModuleNumber As Integer, Optional ByVal SlatNumber As Byte = 1)
-            APEX_Firing_Software.ThisHardware.TransmitUSB(Chr(ModuleNumber + 127) & Chr(SlatNumber) & Chr(0))
+            APEX_Firing_Software.ThisHardware.TransmitUSB(Chr(ModuleNumber + 127) & Chr(SlatNumber + 74) & Chr(0))
+            APEX_Firing_Software.ThisHardware.ReceiveUSB(0)
             APEX_Firing_Software.ThisHardware.TransmitUSB(Chr(ModuleNumber + 127) & Chr(PinNumber + 62) & Chr(2))
             APEX_Firing_Software.ThisHardware.ReceiveUSB(0)
         End Sub
@@ -298,7 +299,8 @@ Public Module Modules
             APEX_Firing_Software.ThisHardware.PowerOffModule(ModNum + 127)
         End Sub
         Public Overrides Sub FireCue(ByVal PinNumber As Byte, ByVal ModuleNumber As Integer, Optional ByVal SlatNumber As Byte = 1)
-            APEX_Firing_Software.ThisHardware.TransmitUSB(Chr(ModuleNumber + 127) & Chr(SlatNumber) & Chr(0))
+            APEX_Firing_Software.ThisHardware.TransmitUSB(Chr(ModuleNumber + 127) & Chr(SlatNumber + 74) & Chr(0))
+            APEX_Firing_Software.ThisHardware.ReceiveUSB(0)
             APEX_Firing_Software.ThisHardware.TransmitUSB(Chr(ModuleNumber + 127) & Chr(PinNumber + 62) & Chr(2))
             APEX_Firing_Software.ThisHardware.ReceiveUSB(0)
         End Sub

@@ -69,7 +69,7 @@ Public Module Showfilereader
         ''' <remarks></remarks>
         Public Function MusicFileCheck(ByRef MusicFile) As Integer
             If IO.File.Exists(MusicFile) Then 'check the music file exists
-                If Strings.Right(MusicFile, 3) = "wav" Then      'check for WAV extension
+                If LCase(Strings.Right(MusicFile, 3)) = "wav" Then      'check for WAV extension
 
                     Me.Music = MusicFile
 
@@ -158,8 +158,8 @@ Public Module Showfilereader
                     End Try
 
                 Case "area" 'area - used to add letters and numbers
-                    currentArea(0) = currentLine(2) 'Area name
-                    currentArea(1) = currentLine(1) 'Area Group number
+                    currentArea(0) = currentLine(2) 'Area Group number
+                    currentArea(1) = currentLine(1) 'Area name
                     findasuccesscueentry = False
 
                     ' A line is rejected when either its name or its group number is already used.
@@ -433,7 +433,7 @@ Public Module Showfilereader
                                 ' A repeat of module, slat and pin anywhere earlier in the show is
                                 ' only a warning and leaves isValid alone. A slat longer than one
                                 ' character makes Convert.ToChar throw, which rejects the line.
-                                If Convert.ToInt32(currentLine(2)) = i.ModuleNumber And (Convert.ToChar(currentLine(3)) = i.Slat Or tempModuleType2.ToUpper = "M32") And Convert.ToInt32(currentLine(4)) = i.Pin Then
+                                If Convert.ToInt32(currentLine(2)) = i.ModuleNumber And (Convert.ToChar(currentLine(3).ToLower) = i.Slat Or tempModuleType2.ToUpper = "M32") And Convert.ToInt32(currentLine(4)) = i.Pin Then
 
                                     ErrorList.Add("WARNING on line " & lineNumber & ": This is a repeat cue.  This is allowed, but warning provided in case this was unintentional.")
                                     isWarnings = True
@@ -550,7 +550,9 @@ Public Module Showfilereader
                             If tempFireLine.FireFrame < (LastFireFrame + 1) Then 'if firetime is earlier than the last one...
                                 LineDataValidity = False
                                 CreateError("Error on line " & lineNumber & ": Invalid Fire Time: either out of sequence, or too close to previous time")
-                            Else
+                            ElseIf MusicDurationFrames = 0 Or tempFireLine.FireFrame <= MusicDurationFrames Then
+                                ' A cue after the end of the music opens no cluster; it is
+                                ' rejected below.
 
                                 tempCluster.FireFrame = tempFireLine.FireFrame
                                 FireSeries.Add(tempCluster)

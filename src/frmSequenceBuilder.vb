@@ -641,7 +641,7 @@ Partial Public Class frmSequenceBuilder
     End Sub
 
     Private Sub DelayUpdate()
-        If DelayUpdateBox.Capture And Not String.IsNullOrEmpty(DelayUpdateBox.Text) Then
+        If DelayUpdateBox.Capture And IsNumeric(DelayUpdateBox.Text) Then
             FLPLoadedSequence.Controls.Item(SelectedSequenceEvent).Text = "Delay: " & DelayUpdateBox.Text & " seconds"
             ' Converted with Visual Basic string-to-Single rules, e.g. "2.5" gives 2.5.
             Dim tempDouble As Single = DelayUpdateBox.Text
@@ -650,7 +650,7 @@ Partial Public Class frmSequenceBuilder
             DelayUpdateBox.Capture = False
             DelayUpdateBox.Visible = False
 
-        Else  ' if text is empty, hide the box without changing the delay
+        Else  ' if text is empty or no number, hide the box without changing the delay
             DelayUpdateBox.Text = ""
             DelayUpdateBox.Capture = False
             DelayUpdateBox.Visible = False
@@ -695,6 +695,7 @@ Partial Public Class frmSequenceBuilder
             APEX_Firing_Software.SequencesArray(SelectedSequence).SequenceIndex = SelectedSequence
             SequenceLabelArray(SelectedSequence).BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
             FLPLoadedSequence.Controls.Clear()
+            SelectedSequenceEvent = -1
 
         End If
         ' Runs even when the clear was cancelled. Pin images are rebuilt from the refreshed
@@ -870,44 +871,47 @@ Partial Public Class frmSequenceBuilder
                 ' be used by another event or sequence.
                 APEX_Firing_Software.SetModuleSequenceContinuity()
 
-                Select Case ModType
-                    'Delete Button for Fire Pin Sequence event and set available pin properties
-                    Case Is = "M32"
-                        ' Lightning Pack has no sliding or fixed grouping like TP Pack
-                        Dim PinNumber As Integer = (Slat - 5) * 8 + Pin
-                        If ApexMod.Pins(PinNumber).InSequence = False Then
-                            Dim tempPin = ApexMod.Pins(PinNumber)
-                            If tempPin.Connected = True Then
-                                PinsPanelArray(Slat, Pin).BackgroundImage = APEX_Firing_Software.SizedContYes
+                ' Only the grid on screen shows this module's pins.
+                If ModNumber = SelectedModule Then
+                    Select Case ModType
+                        'Delete Button for Fire Pin Sequence event and set available pin properties
+                        Case Is = "M32"
+                            ' Lightning Pack has no sliding or fixed grouping like TP Pack
+                            Dim PinNumber As Integer = (Slat - 5) * 8 + Pin
+                            If ApexMod.Pins(PinNumber).InSequence = False Then
+                                Dim tempPin = ApexMod.Pins(PinNumber)
+                                If tempPin.Connected = True Then
+                                    PinsPanelArray(Slat, Pin).BackgroundImage = APEX_Firing_Software.SizedContYes
+                                Else
+                                    PinsPanelArray(Slat, Pin).BackgroundImage = APEX_Firing_Software.SizedContNo
+                                End If
                             Else
-                                PinsPanelArray(Slat, Pin).BackgroundImage = APEX_Firing_Software.SizedContNo
+                                Dim tempPin = ApexMod.Pins(PinNumber)
+                                If tempPin.Connected = True Then
+                                    PinsPanelArray(Slat, Pin).BackgroundImage = SizedTPScrCnt
+                                Else
+                                    PinsPanelArray(Slat, Pin).BackgroundImage = SizedTPScrNCnt
+                                End If
                             End If
-                        Else
-                            Dim tempPin = ApexMod.Pins(PinNumber)
-                            If tempPin.Connected = True Then
-                                PinsPanelArray(Slat, Pin).BackgroundImage = SizedTPScrCnt
+                        Case Is = "M144", "M156"
+                            If ApexMod.Pins(Slat + 1, Pin).InSequence = False Then
+                                Dim tempPin = ApexMod.Pins(Slat + 1, Pin)
+                                If tempPin.Connected = True Then
+                                    PinsPanelArray(Slat, Pin).BackgroundImage = APEX_Firing_Software.SizedContYes
+                                Else
+                                    PinsPanelArray(Slat, Pin).BackgroundImage = APEX_Firing_Software.SizedContNo
+                                End If
                             Else
-                                PinsPanelArray(Slat, Pin).BackgroundImage = SizedTPScrNCnt
+                                Dim tempPin = ApexMod.Pins(Slat + 1, Pin)
+                                If tempPin.Connected = True Then
+                                    PinsPanelArray(Slat, Pin).BackgroundImage = SizedTPScrCnt
+                                Else
+                                    PinsPanelArray(Slat, Pin).BackgroundImage = SizedTPScrNCnt
+                                End If
                             End If
-                        End If
-                    Case Is = "M144", "M156"
-                        If ApexMod.Pins(Slat + 1, Pin).InSequence = False Then
-                            Dim tempPin = ApexMod.Pins(Slat + 1, Pin)
-                            If tempPin.Connected = True Then
-                                PinsPanelArray(Slat, Pin).BackgroundImage = APEX_Firing_Software.SizedContYes
-                            Else
-                                PinsPanelArray(Slat, Pin).BackgroundImage = APEX_Firing_Software.SizedContNo
-                            End If
-                        Else
-                            Dim tempPin = ApexMod.Pins(Slat + 1, Pin)
-                            If tempPin.Connected = True Then
-                                PinsPanelArray(Slat, Pin).BackgroundImage = SizedTPScrCnt
-                            Else
-                                PinsPanelArray(Slat, Pin).BackgroundImage = SizedTPScrNCnt
-                            End If
-                        End If
 
-                End Select
+                    End Select
+                End If
 
             End If
         Next
@@ -993,7 +997,7 @@ Partial Public Class frmSequenceBuilder
             ' When the selected button does not have focus, Enter sent to the focused button
             ' raises its Click. That makes the focused button the selected event, so the key acts
             ' on it.
-            If FLPLoadedSequence.Controls.Item(SelectedSequenceEvent).Focused = False Then SendKeys.SendWait("{Enter}")
+            If SelectedSequenceEvent = -1 OrElse FLPLoadedSequence.Controls.Item(SelectedSequenceEvent).Focused = False Then SendKeys.SendWait("{Enter}")
 
             ' Delete item from sequence list with Index = Tag of button and PgUp/PgDn press.
             DeleteSeqButton(SelectedSequenceEvent)
@@ -1001,7 +1005,7 @@ Partial Public Class frmSequenceBuilder
 
         ' Check for PgUp key
         If (e.KeyCode = Keys.Prior) And (FLPLoadedSequence.ContainsFocus) Then
-            If FLPLoadedSequence.Controls.Item(SelectedSequenceEvent).Focused = False Then SendKeys.SendWait("{Enter}")
+            If SelectedSequenceEvent = -1 OrElse FLPLoadedSequence.Controls.Item(SelectedSequenceEvent).Focused = False Then SendKeys.SendWait("{Enter}")
             ' item to be moved up, 
             MoveButtonUp(SelectedSequenceEvent)
 
@@ -1009,7 +1013,7 @@ Partial Public Class frmSequenceBuilder
 
         ' Check for PgDn key
         If (e.KeyCode = Keys.Next) And (FLPLoadedSequence.ContainsFocus) Then
-            If FLPLoadedSequence.Controls.Item(SelectedSequenceEvent).Focused = False Then SendKeys.SendWait("{Enter}")
+            If SelectedSequenceEvent = -1 OrElse FLPLoadedSequence.Controls.Item(SelectedSequenceEvent).Focused = False Then SendKeys.SendWait("{Enter}")
             ' item to be moved down
             MoveButtonDown(SelectedSequenceEvent)
 
@@ -1074,7 +1078,7 @@ Partial Public Class frmSequenceBuilder
 
     Private Sub ButtonAddDelay_Click(sender As Object, e As EventArgs) Handles ButtonAddDelay.Click
         ' check for valid entry - if not display dialogue with help data
-        If String.IsNullOrEmpty(TextBoxAddDelay.Text) Then
+        If Not IsNumeric(TextBoxAddDelay.Text) Then
             MsgBox("Enter delay time in seconds" & vbCrLf & vbCrLf & "Examples: ""5.25"", ""15"", ""0.5"")")
             Exit Sub
         Else

@@ -19,6 +19,14 @@ Public Class ContinuityTests
         Assert.True(PumpUntil(Function() Main.LabelCIMStatus.Text = "USB CIM: Connected"))
         UnplugBus()
         Assert.True(PumpUntil(Function() Main.LabelCIMStatus.Text = "USB CIM: Disconnected"))
+
+        ' A module scan refused while unplugged leaves the status polling on.
+        Main.TabControl1.SelectedTab = Main.TabPageContinuity
+        Using Boxes As New MessageBoxAnswerer(DialogResult.OK)
+            Main.ButtonModOnly.PerformClick()
+        End Using
+        WriteBus(Bus)
+        Assert.True(PumpUntil(Function() Main.LabelCIMStatus.Text = "USB CIM: Connected"))
     End Sub
 
     <Fact>

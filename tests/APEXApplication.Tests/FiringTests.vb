@@ -80,6 +80,21 @@ Public Class FiringTests
     End Sub
 
     <Fact>
+    Public Sub DisarmThatFailsAtTheEndOfTheShowIsRetried()
+        WriteBus(Bus)
+        Dim Main = OpenShowToFire()
+
+        ' Module 9 is back on the bus when the operator chooses to retry.
+        Using Boxes As New MessageBoxAnswerer(DialogResult.Yes, Sub(Text) If Text.StartsWith("CAUTION") Then WriteBus(Bus))
+            Main.ButtonArmModules.PerformClick()
+            Main.ButtonFireShow.PerformClick()
+            WriteBus(Bus.Replace("module 9 M156 m12", ""))
+            Assert.True(PumpUntil(Function() Main.LabelArmStatus.Text = "System Disarmed"))
+        End Using
+        Assert.Contains("disarm 9", CimLogLines())
+    End Sub
+
+    <Fact>
     Public Sub RefusedSkipAheadLeavesTheLaterCuesToFire()
         WriteBus(Bus)
         Dim Main = OpenShowToFire()
@@ -114,10 +129,19 @@ Public Class FiringTests
         Using Boxes As New MessageBoxAnswerer(DialogResult.OK)
             Main.ButtonTPArm.PerformClick()
             Assert.True(Main.TouchPanelArmed)
+            ' Protected, the sequenced pin neither fires nor starts the clock.
+            Main.TPProcessClickedModule("9")
+            Main.TPFirePinCue("M,12,12")
+            Assert.False(Main.ButtonTPStopwatchStop.Visible)
             Main.TPProcessClickedModule("7")
             Main.TPFirePinCue("C,4,2")
             Main.SequenceClickHandler(SequenceLabel, EventArgs.Empty)
             Assert.True(PumpUntil(Function() CimLogLines().Length = 6))
+
+            ' Cleared in the builder while its label still shows, the sequence ends at once.
+            Main.SequencesArray(1) = New Sequence
+            Main.SequenceClickHandler(SequenceLabel, EventArgs.Empty)
+            Assert.True(PumpUntil(Function() Not Main.SequencesArray(1).FiringInProgress))
 
             Main.ButtonTPDisarm.PerformClick()
         End Using

@@ -106,17 +106,20 @@ End Module
 
 ''' <summary>
 ''' Answers each message box that the program opens, as the user at the screen would, and keeps its
-''' text (read from the msgbox_text field of Mono's message box form) in Messages.
+''' text (read from the msgbox_text field of Mono's message box form) in Messages. Seen, if given,
+''' is told each text before the box is answered.
 ''' </summary>
 Friend Class MessageBoxAnswerer
     Implements IDisposable
 
     Public ReadOnly Messages As New List(Of String)
     Private ReadOnly Answer As DialogResult
+    Private ReadOnly Seen As Action(Of String)
     Private WithEvents Answering As New Timer With {.Interval = 20}
 
-    Public Sub New(ByVal Answer As DialogResult)
+    Public Sub New(ByVal Answer As DialogResult, Optional ByVal Seen As Action(Of String) = Nothing)
         Me.Answer = Answer
+        Me.Seen = Seen
         Answering.Start()
     End Sub
 
@@ -124,6 +127,7 @@ Friend Class MessageBoxAnswerer
         For Each Box As Form In Application.OpenForms.Cast(Of Form).ToArray()
             If Box.Modal And Box.DialogResult = DialogResult.None Then
                 Messages.Add(CStr(Box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Box)))
+                If Seen IsNot Nothing Then Seen(Messages.Last())
                 Box.DialogResult = Answer
             End If
         Next

@@ -96,6 +96,7 @@ Public Class ShowScriptTests
         Dim Main = OpenShow(BaseScript & "1,6in,5,,10,00:00:01:00,X")
 
         Main.EditScript.PerformClick()
+        Main.EditScript.PerformClick()
 
         Dim Editor = APEXApplication.My.MyProject.Forms.frmScriptEditor
         Assert.True(Editor.Visible)
@@ -105,12 +106,16 @@ Public Class ShowScriptTests
 
     <Fact>
     Public Sub MusicLineEndsTheShow()
-        Dim Music As String = Path.Combine(Path.GetTempPath(), "apex-test-2s.wav")
+        Dim Music As String = Path.Combine(Path.GetTempPath(), "apex-test-2s.WAV")
         WriteSilentWav(Music, 2)
 
-        Dim Show = OpenShow(BaseScript.Replace("REM,test show", "music," & Music) &
-            "1,3in,5,,1,00:00:01:00,Inside" & vbLf &
-            "1,3in,5,,2,00:00:03:00,Past the end").ThisShowFile
+        Dim Show As ShowFile
+        ' If the .WAV were refused, answering No to choosing another file keeps the test from waiting.
+        Using Boxes As New MessageBoxAnswerer(DialogResult.No)
+            Show = OpenShow(BaseScript.Replace("REM,test show", "music," & Music) &
+                "1,3in,5,,1,00:00:01:00,Inside" & vbLf &
+                "1,3in,5,,2,00:00:03:00,Past the end").ThisShowFile
+        End Using
 
         Assert.Equal(60, Show.MusicDurationFrames)
         Assert.Equal("Error on line 10: Invalid Fire Time: fire time is after end of music", Assert.Single(Show.ErrorList))

@@ -92,20 +92,60 @@ Public Class ToolsTests
         Main.TabControl1.SelectedTab = Main.TabPageTools
         Main.ButtonSeqBuilder.PerformClick()
         Dim Builder = APEXApplication.My.MyProject.Forms.frmSequenceBuilder
-        Builder.TextBoxAddModNum.Text = "7"
-        Builder.ComboBoxAddModType.SelectedItem = "M144"
-        Builder.ButtonAddModule.PerformClick()
+        For Each NewModule In {"7 M144", "9 M156"}
+            Builder.TextBoxAddModNum.Text = NewModule.Split(" ")(0)
+            Builder.ComboBoxAddModType.SelectedItem = NewModule.Split(" ")(1)
+            Builder.ButtonAddModule.PerformClick()
+        Next
 
         Builder.SequenceClickHandler(Builder.FLPSequenceLabels.Controls.Cast(Of Label).First(Function(l) CInt(l.Tag) = 1), EventArgs.Empty)
         Builder.ProcessModuleClick("7")
         Builder.ProcessPinClick("C,4,2")
         Builder.TextBoxAddDelay.Text = "1.5"
         Builder.ButtonAddDelay.PerformClick()
+        Builder.ProcessModuleClick("9")
+        Builder.ProcessPinClick("C,4,2")
 
         Dim Events = Main.SequencesArray(1).SequenceEvents
-        Assert.Equal({"Fire Event 7 M144 C 2 4 0", "Delay 0 NA A 0 0 1.5"},
+        Assert.Equal({"Fire Event 7 M144 C 2 4 0", "Delay 0 NA A 0 0 1.5", "Fire Event 9 M156 C 2 4 0"},
                      Events.Select(Function(e) String.Join(" ", e.EventType, e.ModNum, e.ModType, e.Slat, e.SlatNumber, e.Pin, e.DelayTime)))
-        Assert.Equal({"Fire: M144 7-C-4", "Delay: 1.5 seconds"}, Builder.FLPLoadedSequence.Controls.Cast(Of Control).Select(Function(b) b.Text))
+        Dim Buttons = Builder.FLPLoadedSequence.Controls
+        Assert.Equal({"Fire: M144 7-C-4", "Delay: 1.5 seconds", "Fire: M156 9-C-4"}, Buttons.Cast(Of Control).Select(Function(b) b.Text))
+
+        Using Boxes As New MessageBoxAnswerer(DialogResult.Yes)
+            ' A lone decimal point passes the key filter but is no delay.
+            Builder.TextBoxAddDelay.Text = "."
+            Builder.ButtonAddDelay.PerformClick()
+            Assert.StartsWith("Enter delay time in seconds", Assert.Single(Boxes.Messages))
+
+            ' Deleting module 7's cue leaves module 9's grid, on screen, as it was.
+            Dim Pin9C4 As Control = Builder.ModuleDetailPanel.Controls.Cast(Of Control).First(Function(c) CStr(c.Tag) = "C,4,2")
+            Dim Drawn = Pin9C4.BackgroundImage
+            DirectCast(Buttons(0), Button).PerformClick()
+            Builder.ButtonDeleteSeqItem.PerformClick()
+            Assert.Same(Drawn, Pin9C4.BackgroundImage)
+
+            ' The delay editor keeps the delay when given no number.
+            DirectCast(Buttons(0), Button).PerformClick()
+            Builder.DelayUpdateBox.Text = "."
+            GetType(TextBox).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+                Invoke(Builder.DelayUpdateBox, {New KeyPressEventArgs(Chr(13))})
+            Assert.Equal(1.5F, Events(0).DelayTime)
+            Assert.Equal("Delay: 1.5 seconds", Buttons(0).Text)
+
+            ' Clearing the sequence drops the selection with the buttons.
+            DirectCast(Buttons(1), Button).PerformClick()
+            Builder.ButtonClearSeq.PerformClick()
+            Builder.ProcessPinClick("C,4,2")
+            DirectCast(Buttons(0), Button).PerformClick()
+            Assert.Equal(0, Builder.SelectedSequenceEvent)
+
+            ' A key on an event button before any event is selected.
+            Builder.SequenceClickHandler(Builder.FLPSequenceLabels.Controls.Cast(Of Label).First(Function(l) CInt(l.Tag) = 1), EventArgs.Empty)
+            Buttons(0).Focus()
+            Assert.True(Builder.FLPLoadedSequence.ContainsFocus)
+            Builder.Form1_KeyDown(Builder, New KeyEventArgs(Keys.Next))
+        End Using
     End Sub
 
     <Fact>
