@@ -652,6 +652,10 @@ Partial Public Class APEX_Firing_Software
     ''' example, cues with 2 and 3 events and CurrentCue 2 give row 5.
     ''' </summary>
     Private Sub SetFireInfoCurrentCue()
+        ' The row that was current before the move is current no longer.
+        For Each Row As ListViewItem In Me.ListViewFireCueInfo.Items
+            If Row.BackColor = Color.Gold Then Row.BackColor = Color.Transparent
+        Next
         'Set the max fire info current cue to the next cue position
         Me.FireInfoCurrentCue = 0
 
