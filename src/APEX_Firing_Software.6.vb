@@ -56,6 +56,7 @@ Partial Public Class APEX_Firing_Software
                             For Each Module1 In ThisShowFile.Modules
                                 ThisHardware.DisarmModule(Module1(0) + 127)
                             Next
+                            TimerCIMConnection.Start()
                             Exit Sub            'Return to main without changing anything.
                         End If
                     End If
