@@ -6,14 +6,9 @@ Imports System.Xml.Serialization
 
 Imports System.Windows.Forms
 
-Imports CP210xManaged
-
 
 Partial Public Class APEX_Firing_Software
     Inherits System.Windows.Forms.Form
-
-#Region "Globally used variables for file handling"
-#End Region
 
 #Region "Filter events"
 

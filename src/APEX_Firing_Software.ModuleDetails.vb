@@ -2,7 +2,6 @@ Option Explicit On
 
 Imports System.IO
 Imports System.IO.Ports
-Imports DotNetSamples.DeviceManagement
 
 
 Partial Public Class APEX_Firing_Software

@@ -7,28 +7,6 @@ Imports WMPLib
 Partial Public Class APEX_Firing_Software
     Inherits System.Windows.Forms.Form
 
-#Region "Timing Variables"
-
-    'Variables used for timing:
-    '22 ms = 4 ms * 5 + 1 ms)
-#End Region
-
-#Region "Variables used for Sequencing"
-
-    'Variables used for sequencing process:
-
-#End Region
-
-
-#Region "For Touch Panel Fire"
-#End Region
-
-#Region "For Test Music Tab"
-    '===Test Music Tab Variables===
-
-    'Variables for Test Music Tab MP3 Player 
-#End Region
-
 #Region "Touch Panel Firing: "
     '  ****************************Firing Control for Touch Panel Buttons**************************************************
     Private Sub TimerTouchPanelFire_Tick(sender As Object, e As EventArgs) Handles TimerTouchPanelFire.Tick
@@ -45,7 +23,6 @@ Partial Public Class APEX_Firing_Software
         Dim ModuleNumber As Integer 'Variables used to fire each pin.
         Dim CurrentSlat As Integer, CurrentPin As Integer
         Dim Dialogue As String
-        Dim BackColorM32 As Color
 
         Dim EventIndex As Object
         Dim FlashLightRed As Boolean

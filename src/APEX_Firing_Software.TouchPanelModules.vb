@@ -1,17 +1,6 @@
 Partial Public Class APEX_Firing_Software
     Inherits System.Windows.Forms.Form
 
-#Region "Variables"
-#Region "Public Variables"
-
-#End Region
-#Region "Private Variables"
-
-#End Region
-#End Region
-#Region "Controls"
-
-#End Region
 #Region "Touch Panel Specific Methods"
 
     Public Sub TPFirePinCue(ByVal TagString As String)
