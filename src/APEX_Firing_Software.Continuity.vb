@@ -51,9 +51,8 @@ Partial Public Class APEX_Firing_Software
                 ThisHardware.OpenConnection()
             Else
                 SetProgressWindowLocation()
-                ' Maximum is 100 + 150 = 250. The bar starts at 30 and is stepped once for each of
-                ' the 128 modules.
-                frmProgressStatus.ProgressBar.Maximum = TPSequenceLimit + 150
+                ' The bar starts at 30 and is stepped once for each of the 128 modules.
+                frmProgressStatus.ProgressBar.Maximum = 250
                 frmProgressStatus.ProgressBar.Value = 30
                 frmProgressStatus.LabelProgress.Text = "Checking for connected modules..."
                 frmProgressStatus.Show()
@@ -94,9 +93,8 @@ Partial Public Class APEX_Firing_Software
             ThisHardware.OpenConnection()
         Else
             SetProgressWindowLocation()
-            ' Maximum 130, and the bar starts at 100 / 10 = 10.
-            frmProgressStatus.ProgressBar.Maximum = TPSequenceLimit + 30
-            frmProgressStatus.ProgressBar.Value = TPSequenceLimit / 10
+            frmProgressStatus.ProgressBar.Maximum = 130
+            frmProgressStatus.ProgressBar.Value = 10
             frmProgressStatus.LabelProgress.Text = "Checking for connected modules..."
             frmProgressStatus.Show()
             frmProgressStatus.Refresh()
@@ -128,9 +126,8 @@ Partial Public Class APEX_Firing_Software
                 ' known module only gets a short progress animation before its own test.
                 If ConnectedModules(SelectedModule).ModuleType = "NA" Then
                     SetProgressWindowLocation()
-                    ' Maximum 100 + 20 = 120, and the bar starts at 10.
-                    frmProgressStatus.ProgressBar.Maximum = TPSequenceLimit + (2 * 10)
-                    frmProgressStatus.ProgressBar.Value = TPSequenceLimit / 10
+                    frmProgressStatus.ProgressBar.Maximum = 120
+                    frmProgressStatus.ProgressBar.Value = 10
                     frmProgressStatus.LabelProgress.Text = "Checking for connected module..."
                     frmProgressStatus.Show()
                     frmProgressStatus.Refresh()
@@ -142,14 +139,14 @@ Partial Public Class APEX_Firing_Software
                     SelectedModule = TestedModule
                     ModulePanelArray(SelectedModule).BorderStyle = BorderStyle.Fixed3D
                 Else
-                    frmProgressStatus.ProgressBar.Maximum = TPSequenceLimit
+                    frmProgressStatus.ProgressBar.Maximum = 100
                     frmProgressStatus.ProgressBar.Value = 30
                     frmProgressStatus.LabelProgress.Text = "Checking for connected module..."
                     frmProgressStatus.Show()
                     frmProgressStatus.Refresh()
                     ' 100 steps of 5 ms block the UI thread for at least half a second.
                     ' PerformStep stops at Maximum.
-                    For i = 1 To TPSequenceLimit Step 1
+                    For i = 1 To 100 Step 1
                         frmProgressStatus.ProgressBar.PerformStep()
                         frmProgressStatus.ProgressBar.Refresh()
                         Thread.Sleep(5)
@@ -173,14 +170,13 @@ Partial Public Class APEX_Firing_Software
     ''' </summary>
     Private Sub RadioBContinuityResult_Changed(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioBContOnlyResults.CheckedChanged
         If RadioBContOnlyResults.Checked Then
-            ' 0 means continuity only and 1 means comparison with the script. DrawModules is
-            ' redrawn to match.
-            SelectedContResultType = 0
+            ' DrawModules is redrawn to match the result type.
+            SelectedContResultType = ContinuityOnly
             DrawModules()
         ElseIf RadioBScriptCompResults.Checked Then
             Try
                 If ThisShowFile.checkIfValid Then
-                    SelectedContResultType = 1
+                    SelectedContResultType = WithScriptCompare
                     DrawModules()
                 Else
                     MsgBox("No valid show file is loaded", MsgBoxStyle.Exclamation)

@@ -13,7 +13,7 @@ Partial Public Class APEX_Firing_Software
         Dim ErrFlag As Boolean = 0       'Used to see if module arming throws errors
         Dim ErrMods As String = ""
         Dim ModArm As Boolean           'Used to capture return from HAL attempt to arm
-        Dim SystemErr As String         'used to capture return from message box when ModArm is false
+        Dim SystemErr As MsgBoxResult         'used to capture return from message box when ModArm is false
 
         'Check CIM commms.  If comms fail, prompt restart of connxn and return to main
         If ThisHardware.CheckComms = False Then
@@ -50,9 +50,9 @@ Partial Public Class APEX_Firing_Software
                         SystemErr = MsgBox("System was unable to arm the following modules:" & ControlChars.NewLine & ErrMods & ControlChars.NewLine & "  - Check that CIM is connected and ARM key is set to ""ON""." & ControlChars.NewLine & "  - Verify Modules are connected and powered on." & ControlChars.NewLine & "  - Ensure CIM and module batteries are not low." & ControlChars.NewLine & ControlChars.NewLine & "Would you like to ignore and continue?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Module ARM On Failure")
 
                         'If user chooses not to ignore armed modules failure, then disarm any modules that were armed and return to main.
-                        If SystemErr = 7 Then
-                            ' 7 is the No answer. Disarm is sent to every module in the show file,
-                            ' not only those that failed to arm.
+                        If SystemErr = vbNo Then
+                            ' Disarm is sent to every module in the show file, not only those that
+                            ' failed to arm.
                             For Each Module1 In ThisShowFile.Modules
                                 ThisHardware.DisarmModule(Module1(0) + 127)
                             Next
@@ -90,7 +90,7 @@ Partial Public Class APEX_Firing_Software
 
         Dim ErrFlag As Boolean = 0       'Used to see if module disarming throws errors
         Dim ModDisarm As Boolean        'Used to capture return from HAL attempt to disarm
-        Dim SystemErr As String         'Used to capture return from continuity fail message box
+        Dim SystemErr As MsgBoxResult         'Used to capture return from continuity fail message box
 
         'Check CIM commms.  If comms fail, prompt restart of connxn and return to main
         If ThisHardware.CheckComms = False Then
@@ -121,8 +121,8 @@ Partial Public Class APEX_Firing_Software
                                            "or loss of communication with one or more modules." + Environment.NewLine + Environment.NewLine + _
                                            "Would you like to re-attempt module disarming?", MsgBoxStyle.YesNo Or MsgBoxStyle.Critical)
                         'If user chooses to re-attempt, retry disarming modules. Otherwise, set system to disarmed state
-                        If SystemErr = 6 Then           'If system was unable to disarm and user wishes to retry, disarm again
-                            ' 6 is the Yes answer. The retry runs this method again, also while
+                        If SystemErr = vbYes Then           'If system was unable to disarm and user wishes to retry, disarm again
+                            ' The retry runs this method again, also while
                             ' the Disarm button is hidden, and Exit Sub leaves the state changes
                             ' and the timer restart to that inner run.
                             DisarmModules()
@@ -160,7 +160,7 @@ Partial Public Class APEX_Firing_Software
 
     Private Sub ButtonFireShow_Click(sender As Object, e As EventArgs) Handles ButtonFireShow.Click
         Dim PickleSwitchStatus As Boolean
-        Dim StartMessageBoxResponse As String
+        Dim StartMessageBoxResponse As MsgBoxResult
 
         'Disable CIM connection timer
         TimerCIMConnection.Stop()
@@ -190,9 +190,9 @@ Partial Public Class APEX_Firing_Software
         StartMessageBoxResponse = MsgBox("Are you sure?  THIS WILL START THE SHOW AT TIME " & CPHours.ToString("00") & ":" & _
                                          CPMinutes.ToString("00") & ":" & CPSeconds.ToString("00"), MsgBoxStyle.Question + MsgBoxStyle.YesNo)
 
-        ' 6 is the Yes answer. The same button resumes after a pause, and CurrentCue and the music
+        ' The same button resumes after a pause, and CurrentCue and the music
         ' position are kept, so firing continues from there.
-        If StartMessageBoxResponse = 6 Then             'If user selects "yes" on are you sure message box, commence show firing
+        If StartMessageBoxResponse = vbYes Then             'If user selects "yes" on are you sure message box, commence show firing
             FiringInProgress = True
 
             ' Tab pages lose their labels during firing and get them back on cancel or at the end
@@ -254,12 +254,12 @@ Partial Public Class APEX_Firing_Software
         ' Pausing first means nothing fires while the confirmation box is open. Answering No
         ' leaves the show paused and resumable.
         Me.ButtonPauseShow.PerformClick()                       'Stop the show
-        Dim CancelShowMessageBoxResponse As String
+        Dim CancelShowMessageBoxResponse As MsgBoxResult
         CancelShowMessageBoxResponse = MsgBox("Show has been paused." & ControlChars.NewLine & ControlChars.NewLine & "Canceling Show will " & _
         "clear current firing position and clear current music position." & ControlChars.NewLine & ControlChars.NewLine & _
         "You will not be able to resume the show after Cancelling." & ControlChars.NewLine & ControlChars.NewLine & _
         "ARE YOU SURE YOU WANT TO CANCEL SHOW FIRING?", MsgBoxStyle.Exclamation + MsgBoxStyle.YesNo)
-        If CancelShowMessageBoxResponse = 6 Then                'If user selects "yes" on are you sure message box
+        If CancelShowMessageBoxResponse = vbYes Then                'If user selects "yes" on are you sure message box
             Me.tmrMusicTimer.Enabled = 0                        'Disable Music Timer
             Me.tmrFireTimeDisplay.Enabled = 0                   'Disable Firing Timer
             Me.CurrentFrame = 0                                 'Reset current fire frame number to 0

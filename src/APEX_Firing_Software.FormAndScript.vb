@@ -488,7 +488,7 @@ Partial Public Class APEX_Firing_Software
         lblFileName.Text = ""
 
         ' The result type and its radio button are reset together, as at startup.
-        SelectedContResultType = 0
+        SelectedContResultType = ContinuityOnly
         RadioBContOnlyResults.Checked = True
 
         DrawModules()

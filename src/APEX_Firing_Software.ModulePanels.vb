@@ -13,8 +13,8 @@ Partial Public Class APEX_Firing_Software
         Dim intModuleIndex As Integer
 
         ' Starts in connected-only mode, so DrawModules shows just the connected modules and pin
-        ' clicks show no cue info until this is set to 1.
-        SelectedContResultType = 0
+        ' clicks show no cue info until this is set to WithScriptCompare.
+        SelectedContResultType = ContinuityOnly
 
         ' Layout is suspended so adding hundreds of child controls doesn't relayout the panel on
         ' each add.
@@ -119,11 +119,11 @@ Partial Public Class APEX_Firing_Software
         ModuleFlowLayoutPanel.SuspendLayout()
 
         For intModuleIndex = 1 To 128
-            ' In mode 1 the show-file plan is compared with the connected hardware. If both report
+            ' With WithScriptCompare the show-file plan is compared with the connected hardware. If both report
             ' a type but the types differ, the module gets NoMod and "???". If they match, it gets
             ' the normal icon. If it is connected only, it gets NotInShow; if planned only, it
             ' gets NotConnected.
-            If SelectedContResultType = 1 Then
+            If SelectedContResultType = WithScriptCompare Then
                 If ShowFileModules(intModuleIndex).ModuleType <> ConnectedModules(intModuleIndex).ModuleType _
                    And ShowFileModules(intModuleIndex).ModuleType <> "NA" _
                    And ConnectedModules(intModuleIndex).ModuleType <> "NA" Then
@@ -205,7 +205,7 @@ Partial Public Class APEX_Firing_Software
     End Sub
 
     Public Sub ProcessClickedModule(TagString As String, sender As Object, e As System.EventArgs)
-        Dim str As String
+        Dim Answer As MsgBoxResult
 
         'unselect any previsouly selected module
         If SelectedModule <> 128 Then
@@ -225,10 +225,10 @@ Partial Public Class APEX_Firing_Software
 
         'check to see if continuity has been done yet for this module
         If ConnectedModules(SelectedModule).ContPerformed = False Then
-            str = MsgBox("Continuity has not yet been performed for the selected Module." & vbCrLf & vbCrLf _
+            Answer = MsgBox("Continuity has not yet been performed for the selected Module." & vbCrLf & vbCrLf _
             & "Perform Continuity Test on this module?", MsgBoxStyle.YesNo + MsgBoxStyle.Question)
 
-            If str = vbYes Then
+            If Answer = vbYes Then
                 'this is needed to simulate the "click" of the button in code by passing it the current sender
                 'of the this routine then calling the cont routine directly.
                 ButtonIndModCont_Click(sender, e)
@@ -255,9 +255,9 @@ Partial Public Class APEX_Firing_Software
         Dim k As Integer
         Dim l As Integer
 
-        ' Cue info exists only when a show file is being compared (mode 1). Otherwise a pin click
-        ' does nothing.
-        If SelectedContResultType = 1 Then
+        ' Cue info exists only when a show file is being compared. Otherwise a pin click does
+        ' nothing.
+        If SelectedContResultType = WithScriptCompare Then
             strInfo = ""
             ' On an M32 the pin number comes from the grid position. Column 5
             ' holds pins 1-8 and each later column adds 8, so column 6, row 3

@@ -283,7 +283,7 @@ Partial Public Class APEX_Firing_Software
         Dim FailedModules As String = ""
         Dim ArmModCheck As Boolean
         Dim ModuleArmFail As Boolean = False
-        Dim response As String
+        Dim response As MsgBoxResult
 
 
         ' The connection timer is stopped while arming runs.
@@ -333,7 +333,7 @@ Partial Public Class APEX_Firing_Software
 
             'MODULE ARM ERROR REPORTING:  
             If ModuleArmFail = True Then
-                response = CStr(MsgBox("System was unable to arm the following modules:" & vbCrLf & FailedModules & vbCrLf & "  - Check that CIM is connected and ARM key is set to ""ON""." & vbCrLf & "  - Verify Modules are connected and powered on." & vbCrLf & "  - Ensure CIM and module batteries are not low." & vbCrLf & vbCrLf & "Would you like to ignore and continue?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Module ARM On Failure"))
+                response = MsgBox("System was unable to arm the following modules:" & vbCrLf & FailedModules & vbCrLf & "  - Check that CIM is connected and ARM key is set to ""ON""." & vbCrLf & "  - Verify Modules are connected and powered on." & vbCrLf & "  - Ensure CIM and module batteries are not low." & vbCrLf & vbCrLf & "Would you like to ignore and continue?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Module ARM On Failure")
 
                 If response = vbNo Then
                     Dim ModCounter As Integer
@@ -400,7 +400,7 @@ Partial Public Class APEX_Firing_Software
         Dim ModDisaarmResult As Boolean
         Dim DisarmModuleFail As Boolean = False
         Dim MyModule As Integer
-        Dim DialogResult As String
+        Dim Response As MsgBoxResult
 
         If ThisHardware.CheckComms() = False Then
             MsgBox("Connection to CIM has been lost.  Please check USB Connection and battery and try again.")
@@ -426,9 +426,9 @@ Partial Public Class APEX_Firing_Software
             Next MyModule
 
             If DisarmModuleFail = True Then
-                DialogResult = CStr(MsgBox("CAUTION:  CIM was unable to disarm all modules." & Environment.NewLine & Environment.NewLine & "This was either because CIM ARM Key was not set to OFF," & Environment.NewLine & "or loss of communication with one or more modules." & Environment.NewLine & Environment.NewLine & "Would you like to re-attempt module disarming?", MsgBoxStyle.YesNo Or MsgBoxStyle.Critical))
+                Response = MsgBox("CAUTION:  CIM was unable to disarm all modules." & Environment.NewLine & Environment.NewLine & "This was either because CIM ARM Key was not set to OFF," & Environment.NewLine & "or loss of communication with one or more modules." & Environment.NewLine & Environment.NewLine & "Would you like to re-attempt module disarming?", MsgBoxStyle.YesNo Or MsgBoxStyle.Critical)
 
-                If DialogResult = vbYes Then
+                If Response = vbYes Then
                     ' Retrying runs the whole handler again as a nested call. The return skips
                     ' this call's UI changes, because the nested call makes them and restarts
                     ' TimerCIMConnection.

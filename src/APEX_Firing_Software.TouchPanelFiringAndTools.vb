@@ -22,7 +22,7 @@ Partial Public Class APEX_Firing_Software
         Dim FireModeString As String
         Dim ModuleNumber As Integer 'Variables used to fire each pin.
         Dim CurrentSlat As Integer, CurrentPin As Integer
-        Dim Dialogue As String
+        Dim Dialogue As MsgBoxResult
 
         Dim EventIndex As Object
         Dim FlashLightRed As Boolean
@@ -38,11 +38,9 @@ Partial Public Class APEX_Firing_Software
 
             'run check of pickle switch and set TPPickleSwitchCheck variable accordingly.
             TPPickleSwitchCheck = ThisHardware.PickleSwitchCheck
-            ' The style flags add up to 32 + 4 + 1. The 4 + 1 gives the Retry/Cancel button pair,
-            ' so only Retry or Cancel can come back.
             If TPPickleSwitchCheck = False Then
                 'Pickle switch is open.  First, pause firing (Code above).  Then, message the user to close it to continue firing.
-                Dialogue = MsgBox("Pickle switch is open!" & vbCrLf & vbCrLf & "Close Pickle switch in order to continue firing." & vbCrLf & vbCrLf & "If Pickle switch is closed and error continues, check CIM battery" & vbCrLf & vbCrLf & "Click ""RETRY"" to re-check Pickle switch.  Click ""CANCEL"" to Disarm Touch Panel Firing.", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.OkCancel)
+                Dialogue = MsgBox("Pickle switch is open!" & vbCrLf & vbCrLf & "Close Pickle switch in order to continue firing." & vbCrLf & vbCrLf & "If Pickle switch is closed and error continues, check CIM battery" & vbCrLf & vbCrLf & "Click ""RETRY"" to re-check Pickle switch.  Click ""CANCEL"" to Disarm Touch Panel Firing.", MsgBoxStyle.Question + MsgBoxStyle.RetryCancel)
 
                 ' TPPickleSwitchCheck stays False after Retry, so the next tick stops the timer
                 ' and checks the switch again.
@@ -350,7 +348,7 @@ Partial Public Class APEX_Firing_Software
         Dim ModBType As String
         Dim ModBAddr As Integer
         Dim SwapResults As Integer
-        Dim M144WarningDialogueResult As String
+        Dim M144WarningDialogueResult As MsgBoxResult
         Dim ModCount As Integer
 
         ComboBoxModA.Focus()

@@ -345,10 +345,9 @@ Skip:
     Public Sub ModulesContinuity()
         ModuleGlobalReset()
         Dim strReadBuffer As String
-        ' MODEM_STATUS_DCD is &H80 = 128 and serves only as the first address. Addresses 128 to
-        ' 255 fill ConnectedModules(1) to (128), and each address can wait up to the 50 ms read
-        ' timeout, about 6.4 s for a full scan.
-        For i = MODEM_STATUS_DCD To 255 'Go through all 128 possible combination
+        ' Addresses 128 to 255 fill ConnectedModules(1) to (128), and each address can wait up to
+        ' the 50 ms read timeout, about 6.4 s for a full scan.
+        For i = 128 To 255 'Go through all 128 possible combination
             ' Each slot is reset to a generic ApexModule first, so an address that does not
             ' answer, or answers with an unknown byte, keeps a generic entry.
             APEX_Firing_Software.ConnectedModules(i - 127) = New Modules.ApexModule

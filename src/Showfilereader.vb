@@ -107,7 +107,7 @@ Public Module Showfilereader
             Dim MusicSuccess As Integer
             Dim tempFireLine As New FireEvent
             Dim tempCluster As New FireCluster
-            Dim musicupdate As String = ""
+            Dim musicupdate As MsgBoxResult
             Dim tempModulePin As Integer
 
             Dim DoesModuleNumberExist As Boolean = False
