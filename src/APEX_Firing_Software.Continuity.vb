@@ -367,10 +367,9 @@ Partial Public Class APEX_Firing_Software
 
         'check to see if the show file exists, and if so, populate the fire time info
         If ThisShowFile.checkIfValid Then
-            ' The lambda's parameters are named (b, a) but it compares b to a, so the sort is
-            ' ascending by FireFrame. List.Sort is not stable, so cues with equal times may change
-            ' order.
-            ThisShowFile.FireSeries.Sort(Function(b, a) (b.FireFrame.CompareTo(a.FireFrame)))
+            ' The sort is ascending by FireFrame. List.Sort is not stable, so cues with equal times
+            ' may change order.
+            ThisShowFile.FireSeries.Sort(Function(a, b) (a.FireFrame.CompareTo(b.FireFrame)))
 
             'update the music in the player
             Player.URL = ThisShowFile.Music

@@ -136,7 +136,6 @@ Partial Public Class APEX_Firing_Software
         Dim CurrentPinEffect As String = ""
         Dim i As Integer
         Dim ModuleType As String
-        Dim SlatModuleType As String
 
         If ThisShowFile.checkIfValid Then
 
@@ -231,10 +230,10 @@ Partial Public Class APEX_Firing_Software
                     ' Empty module slots are skipped, so only populated modules contribute
                     ' effects.
                     If Not ShowFileModules(i).ModuleType = "NA" Then
-                        SlatModuleType = ShowFileModules(i).ModuleType
+                        ModuleType = ShowFileModules(i).ModuleType
                         'find what has been set
 
-                        Select Case SlatModuleType
+                        Select Case ModuleType
                             Case "M32"
                                 For SelectPin = 1 To 32
                                     If (ShowFileModules(i).CheckPinShowFile(SelectPin, 1) = True) And _

@@ -35,13 +35,13 @@ Partial Public Class APEX_Firing_Software
                     MsgBox("Set CIM ARM Key to ""ON""" & ControlChars.NewLine & ControlChars.NewLine & "...then click OK")
 
                     'Attempt to arm all modules listed in current show file.  Do not include CIM.
-                    For Each Module1 In ThisShowFile.Modules
+                    For Each ShowModule In ThisShowFile.Modules
                         ' Each module number is offset by 127 here and in every DisarmModule call,
                         ' so keep the two offsets matching.
-                        ModArm = ThisHardware.ArmModule(Module1(0) + 127)
+                        ModArm = ThisHardware.ArmModule(ShowModule(0) + 127)
                         If ModArm = False Then
                             ErrFlag = 1
-                            ErrMods = ErrMods + "Mod-#" + Module1(0) + ControlChars.Tab
+                            ErrMods = ErrMods + "Mod-#" + ShowModule(0) + ControlChars.Tab
                         End If
                     Next
 
@@ -53,8 +53,8 @@ Partial Public Class APEX_Firing_Software
                         If SystemErr = vbNo Then
                             ' Disarm is sent to every module in the show file, not only those that
                             ' failed to arm.
-                            For Each Module1 In ThisShowFile.Modules
-                                ThisHardware.DisarmModule(Module1(0) + 127)
+                            For Each ShowModule In ThisShowFile.Modules
+                                ThisHardware.DisarmModule(ShowModule(0) + 127)
                             Next
                             TimerCIMConnection.Start()
                             Exit Sub            'Return to main without changing anything.
@@ -108,8 +108,8 @@ Partial Public Class APEX_Firing_Software
                     MsgBox("Set CIM ARM Key to ""OFF""!!!" + Environment.NewLine + "...then click OK")
 
                     'Disarm all modules listed in current show file
-                    For Each Module1 In ThisShowFile.Modules
-                        ModDisarm = ThisHardware.DisarmModule(Module1(0) + 127)
+                    For Each ShowModule In ThisShowFile.Modules
+                        ModDisarm = ThisHardware.DisarmModule(ShowModule(0) + 127)
                         If ModDisarm = False Then
                             ErrFlag = 1
                         End If

@@ -5,7 +5,7 @@ Partial Public Class APEX_Firing_Software
     Inherits System.Windows.Forms.Form
 
 #Region "Initialization Sub"
-    Public Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Public Sub APEX_Firing_Software_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         InitializeModuleControls() 'This sub is in the Module Panel Detail Code section at the bottom of the code
         ThisHardware = New Hardware
 
@@ -167,14 +167,14 @@ Partial Public Class APEX_Firing_Software
 
     End Sub
 
-    Private Sub Form1_ResizeBegin(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ResizeBegin
+    Private Sub APEX_Firing_Software_ResizeBegin(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ResizeBegin
         ' While the user drags the window edge, SizeChanged skips the relayout. ResizeEnd then
         ' does it once.
         TrackManualResize = True
 
     End Sub
 
-    Private Sub Form1_ResizeEnd(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ResizeEnd
+    Private Sub APEX_Firing_Software_ResizeEnd(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ResizeEnd
         TrackManualResize = False
         'Format the screen for the current tab
         If TabControl1.SelectedTab Is TabPageContinuity Then
@@ -198,7 +198,7 @@ Partial Public Class APEX_Firing_Software
     ''' Maximize and restore raise SizeChanged without ResizeBegin, so the relayout also has to
     ''' happen here.
     ''' </summary>
-    Private Sub Form1_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
+    Private Sub APEX_Firing_Software_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
         'Format the screen for the current tab
         If TrackManualResize = False Then
             If TabControl1.SelectedTab Is TabPageContinuity Then
@@ -235,7 +235,7 @@ Partial Public Class APEX_Firing_Software
         End If
     End Sub
 
-    Private Sub Form1_Closing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub APEX_Firing_Software_Closing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
     End Sub
 
     Private Sub TimerCIMConnection_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerCIMConnection.Tick

@@ -250,10 +250,10 @@ Partial Public Class APEX_Firing_Software
         Dim strInfo As String
         Dim strValues() As String = TagString.Split(New Char() {","c})
         Dim intPinNum As Integer
-        Dim i As Integer
-        Dim j As Integer
-        Dim k As Integer
-        Dim l As Integer
+        Dim FireHours As Integer
+        Dim FireMinutes As Integer
+        Dim FireSeconds As Integer
+        Dim FireFrames As Integer
 
         ' Cue info exists only when a show file is being compared. Otherwise a pin click does
         ' nothing.
@@ -280,10 +280,10 @@ Partial Public Class APEX_Firing_Software
                                     ' hours:minutes:seconds:frames. For example, 113432 gives 1
                                     ' (113432 \ 108000), then 3 (5432 \ 1800), then 1 (32 \ 30)
                                     ' and 2, shown as "1:3:1:2".
-                                    i = fireevent.FireFrame \ (30 * 60 * 60)
-                                    j = (fireevent.FireFrame Mod (30 * 60 * 60)) \ (30 * 60)
-                                    k = ((fireevent.FireFrame Mod (30 * 60 * 60)) Mod (30 * 60)) \ 30
-                                    l = ((fireevent.FireFrame Mod (30 * 60 * 60)) Mod (30 * 60)) Mod 30
+                                    FireHours = fireevent.FireFrame \ (30 * 60 * 60)
+                                    FireMinutes = (fireevent.FireFrame Mod (30 * 60 * 60)) \ (30 * 60)
+                                    FireSeconds = ((fireevent.FireFrame Mod (30 * 60 * 60)) Mod (30 * 60)) \ 30
+                                    FireFrames = ((fireevent.FireFrame Mod (30 * 60 * 60)) Mod (30 * 60)) Mod 30
 
                                     strInfo = strInfo _
                                               & "The loaded .SHO file contains the following for" & vbCrLf _
@@ -293,17 +293,17 @@ Partial Public Class APEX_Firing_Software
                                               & Environment.NewLine _
                                               & "     Group: " & fireevent.GroupNumber & vbNewLine _
                                               & "     Caliber: " & fireevent.Caliber & vbNewLine _
-                                              & "     Fire Time: " & i & ":" & j & ":" & k & ":" & l & "," & Environment.NewLine _
+                                              & "     Fire Time: " & FireHours & ":" & FireMinutes & ":" & FireSeconds & ":" & FireFrames & "," & Environment.NewLine _
                                               & "     Effect: " & fireevent.Effect _
                                               & vbNewLine _
                                               & vbNewLine
                                 End If
                             Case "M32"
                                 If Convert.ToInt32(fireevent.Pin) = intPinNum Then
-                                    i = fireevent.FireFrame \ (30 * 60 * 60)
-                                    j = (fireevent.FireFrame Mod (30 * 60 * 60)) \ (30 * 60)
-                                    k = ((fireevent.FireFrame Mod (30 * 60 * 60)) Mod (30 * 60)) \ 30
-                                    l = ((fireevent.FireFrame Mod (30 * 60 * 60)) Mod (30 * 60)) Mod 30
+                                    FireHours = fireevent.FireFrame \ (30 * 60 * 60)
+                                    FireMinutes = (fireevent.FireFrame Mod (30 * 60 * 60)) \ (30 * 60)
+                                    FireSeconds = ((fireevent.FireFrame Mod (30 * 60 * 60)) Mod (30 * 60)) \ 30
+                                    FireFrames = ((fireevent.FireFrame Mod (30 * 60 * 60)) Mod (30 * 60)) Mod 30
 
                                     strInfo = strInfo _
                                               & "The loaded .SHO file contains the following for" & vbCrLf _
@@ -312,7 +312,7 @@ Partial Public Class APEX_Firing_Software
                                               & Environment.NewLine _
                                               & "     Group: " & fireevent.GroupNumber & vbNewLine _
                                               & "     Caliber: " & fireevent.Caliber & vbNewLine _
-                                              & "     Fire Time: " & i & ":" & j & ":" & k & ":" & l & "," & Environment.NewLine _
+                                              & "     Fire Time: " & FireHours & ":" & FireMinutes & ":" & FireSeconds & ":" & FireFrames & "," & Environment.NewLine _
                                               & "     Effect: " & fireevent.Effect _
                                               & vbNewLine _
                                               & vbNewLine

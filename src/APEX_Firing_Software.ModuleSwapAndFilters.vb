@@ -188,7 +188,7 @@ Partial Public Class APEX_Firing_Software
         APEXAboutBox.Show()
     End Sub
 
-    Private Sub ButtonSeqBuilder_Click_1(sender As System.Object, e As System.EventArgs) Handles ButtonSeqBuilder.Click
+    Private Sub ButtonSeqBuilder_Click(sender As System.Object, e As System.EventArgs) Handles ButtonSeqBuilder.Click
         ' Open the New Seq Builder form
         frmSequenceBuilder.Show()
 
@@ -504,11 +504,11 @@ Partial Public Class APEX_Firing_Software
                 ' CInt accepts both kinds of Module items: the show file's stored numbers and the
                 ' Integer indices.
                 Dim ModNumb As Integer = CInt(ComboBoxFilterModule.SelectedItem)
-                Dim ModTemp As String
+                Dim ModuleType As String
                 If ShowFileModules(ModNumb).ModuleType <> "NA" Then
-                    ModTemp = ShowFileModules(ModNumb).ModuleType
+                    ModuleType = ShowFileModules(ModNumb).ModuleType
 
-                    Select Case ModTemp
+                    Select Case ModuleType
 
                         Case "M32"
                             ' M32 has no slats. The list is cleared again so that "-NA-" is the

@@ -397,7 +397,7 @@ Partial Public Class APEX_Firing_Software
         ButtonTPStopwatchReset.Visible = True
         ButtonTPStopwatchStop.Visible = False
 
-        Dim ModDisaarmResult As Boolean
+        Dim ModDisarmResult As Boolean
         Dim DisarmModuleFail As Boolean = False
         Dim MyModule As Integer
         Dim Response As MsgBoxResult
@@ -418,8 +418,8 @@ Partial Public Class APEX_Firing_Software
             For MyModule = 1 To 128 'Loop through module array
                 ' This is the same ContPerformed set that arming used.
                 If ConnectedModules(MyModule).ContPerformed = True Then
-                    ModDisaarmResult = ThisHardware.DisarmModule(MyModule + 127)
-                    If ModDisaarmResult = False Then
+                    ModDisarmResult = ThisHardware.DisarmModule(MyModule + 127)
+                    If ModDisarmResult = False Then
                         DisarmModuleFail = True
                     End If
                 End If

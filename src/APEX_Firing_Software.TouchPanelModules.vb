@@ -16,19 +16,19 @@ Partial Public Class APEX_Firing_Software
 
         Dim PinData() As String
 
-        Dim Mod1 As Object
+        Dim ConnectedModule As Object
 
-        Mod1 = ConnectedModules(TPSelectedModule)
+        ConnectedModule = ConnectedModules(TPSelectedModule)
 
         ' The tag holds comma-separated fields. Field 1 is the pin within the column and field 2
         ' is the grid column.
         PinData = TagString.Split(",")
 
-        Dim TPPinCol As Integer = CInt(PinData(1))
+        Dim TPPin As Integer = CInt(PinData(1))
 
-        Dim TPPinRow As Integer = CInt(PinData(2))
+        Dim TPSlat As Integer = CInt(PinData(2))
 
-        Dim ModType As Object = Mod1.ModuleType
+        Dim ModType As Object = ConnectedModule.ModuleType
 
         If ModType <> "M156" And ModType <> "M144" Then
 
@@ -47,10 +47,10 @@ Partial Public Class APEX_Firing_Software
 
                 ' Each M32 bank occupies grid columns 5 to 8, 8 pins per column, so the pin number
                 ' is (column - 5) * 8 + pin. For example, column 6, pin 3 gives (6 - 5) * 8 + 3 =
-                ' 11. This must match the Pin1StNo numbering in DrawTPModuleDetails.
-                PinNumber = ((TPPinRow - 5) * 8) + TPPinCol
+                ' 11. This must match the pin numbering in DrawTPModuleDetails.
+                PinNumber = ((TPSlat - 5) * 8) + TPPin
 
-                ModPin = Mod1.Pins(PinNumber)
+                ModPin = ConnectedModule.Pins(PinNumber)
 
                 PinInSequence = ModPin.InSequence
 
@@ -66,17 +66,17 @@ Partial Public Class APEX_Firing_Software
 
                     ' InSequence is read again after ClearConnectedPin, so the cell shows the
                     ' pin's state after the clear.
-                    ModPin = Mod1.Pins(PinNumber)
+                    ModPin = ConnectedModule.Pins(PinNumber)
 
                     PinInSequence = ModPin.InSequence
 
                     If PinInSequence = True Then
 
-                        TPPinsPanelArray(TPPinRow, TPPinCol).BackgroundImage = SizedTPScrNCnt
+                        TPPinsPanelArray(TPSlat, TPPin).BackgroundImage = SizedTPScrNCnt
 
                     Else
 
-                        TPPinsPanelArray(TPPinRow, TPPinCol).BackgroundImage = SizedContNo
+                        TPPinsPanelArray(TPSlat, TPPin).BackgroundImage = SizedContNo
 
                     End If
 
@@ -99,7 +99,7 @@ Partial Public Class APEX_Firing_Software
 
             ' Pins is indexed from slat 1, but grid columns start at 0, so grid column c maps to
             ' slat c + 1.
-            ModPin = Mod1.Pins(TPPinRow + 1, TPPinCol)
+            ModPin = ConnectedModule.Pins(TPSlat + 1, TPPin)
 
             PinInSequence = ModPin.InSequence
 
@@ -110,21 +110,21 @@ Partial Public Class APEX_Firing_Software
                 ' A slat cue is sent as two three-character groups: the module, slat and zero,
                 ' then the module, pin and 2. For example, module 2, grid column 0, pin 5 gives
                 ' codes 129, 75, 0, 129, 67, 2.
-                commandString = (TPModNoString & Chr(TPPinRow + 75) & Chr(0) & TPModNoString & Chr(TPPinCol + 62) & Chr(2))
+                commandString = (TPModNoString & Chr(TPSlat + 75) & Chr(0) & TPModNoString & Chr(TPPin + 62) & Chr(2))
 
-                ConnectedModules(TPSelectedModule).ClearConnectedPin(CByte(TPPinCol), CByte(TPPinRow + 1))
+                ConnectedModules(TPSelectedModule).ClearConnectedPin(CByte(TPPin), CByte(TPSlat + 1))
 
-                ModPin = Mod1.Pins(TPPinRow + 1, TPPinCol)
+                ModPin = ConnectedModule.Pins(TPSlat + 1, TPPin)
 
                 PinInSequence = ModPin.InSequence
 
                 If PinInSequence = True Then
 
-                    TPPinsPanelArray(TPPinRow, TPPinCol).BackgroundImage = SizedTPScrNCnt
+                    TPPinsPanelArray(TPSlat, TPPin).BackgroundImage = SizedTPScrNCnt
 
                 Else
 
-                    TPPinsPanelArray(TPPinRow, TPPinCol).BackgroundImage = SizedContNo
+                    TPPinsPanelArray(TPSlat, TPPin).BackgroundImage = SizedContNo
 
                 End If
 
@@ -156,7 +156,7 @@ Partial Public Class APEX_Firing_Software
 
     Public Sub TPDrawModules()
 
-        Dim myItsModuleType As String = ""
+        Dim ModuleTypeName As String = ""
 
         TPModuleFlowLayoutPanel.SuspendLayout()
 
@@ -179,26 +179,26 @@ Partial Public Class APEX_Firing_Software
 
                 TPModulePanelArray(ModNum).BackgroundImage = My.Resources.M32
 
-                myItsModuleType = "M32"
+                ModuleTypeName = "M32"
 
             ElseIf ModType = "M144" Then
 
                 TPModulePanelArray(ModNum).BackgroundImage = My.Resources.M144
 
-                myItsModuleType = "M144"
+                ModuleTypeName = "M144"
 
             ElseIf ModType = "M156" Then
 
                 TPModulePanelArray(ModNum).BackgroundImage = My.Resources.M156
 
-                myItsModuleType = "M156"
+                ModuleTypeName = "M156"
 
             End If
 
             ' Only modules whose type matched one of the three cases get a label and are shown.
             If Not IsNothing(TPModulePanelArray(ModNum).BackgroundImage) Then
 
-                TPModuleLabelArray(ModNum).Text = "Mod " & ModNum & ": " & myItsModuleType
+                TPModuleLabelArray(ModNum).Text = "Mod " & ModNum & ": " & ModuleTypeName
 
                 TPModulePanelArray(ModNum).Visible = True
 
@@ -366,9 +366,9 @@ Partial Public Class APEX_Firing_Software
             ' ********************************************
             ' For M32 modules that have 4 banks of 8 pins
 
-            Dim Pin1StNo As Integer = 1
+            Dim PinNumber As Integer = 1
 
-            ' Cells are walked column by column, so Pin1StNo numbers column 5 pins 1 to 8 as 1 to
+            ' Cells are walked column by column, so PinNumber numbers column 5 pins 1 to 8 as 1 to
             ' 8, column 6 as 9 to 16, and so on up to 32.
             For BankCntr As Integer = 0 To 12 ' BankCntr will range from 0 to 12
 
@@ -390,11 +390,11 @@ Partial Public Class APEX_Firing_Software
 
                             ' Which pins is unimportant, just that they can be drawn on their cell by name and brought into visibility.
 
-                            TPPinsLabelArray(BankCntr, PinCntr).Text = Pin1StNo
+                            TPPinsLabelArray(BankCntr, PinCntr).Text = PinNumber
 
                             TPPinsPanelArray(BankCntr, PinCntr).Visible = True
 
-                            Dim ModPin As Object = [Module].Pins(Pin1StNo)
+                            Dim ModPin As Object = [Module].Pins(PinNumber)
 
                             If ModPin.Connected = True Then
 
@@ -412,7 +412,7 @@ Partial Public Class APEX_Firing_Software
 
                             Else
 
-                                Dim ModPin1 As Object = [Module].Pins(Pin1StNo)
+                                Dim ModPin1 As Object = [Module].Pins(PinNumber)
 
                                 Dim ModPinInSequence As Boolean = ModPin1.InSequence
 
@@ -428,7 +428,7 @@ Partial Public Class APEX_Firing_Software
 
                             End If
 
-                            Pin1StNo += 1
+                            PinNumber += 1
 
                         Else
 

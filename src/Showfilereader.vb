@@ -275,8 +275,8 @@ Public Module Showfilereader
                     Dim digitcheck As Integer
                     Dim DoesAreaExist As Boolean = False
                     Dim DoesCaliberExist As Boolean = False
-                    Dim tempModuleNumber2 As String
-                    Dim tempModuleType2 As String = ""
+                    Dim FireModuleNumber As String
+                    Dim FireModuleType As String = ""
                     CaliberCheck = "Caliber error"
                     AreaCheck = "Area error"
                     EffectCheck = "Effect error"
@@ -331,13 +331,13 @@ Public Module Showfilereader
                     Try
                         ' The converted number is compared as text, so "03" in a fire line matches
                         ' a module defined as "3".
-                        tempModuleNumber2 = Convert.ToInt32(currentLine(2))
-                        tempModuleType2 = ""
+                        FireModuleNumber = Convert.ToInt32(currentLine(2))
+                        FireModuleType = ""
                         DoesModuleNumberExist = True
                         For Each x In (modules)
-                            If tempModuleNumber2 = x(0) Then
+                            If FireModuleNumber = x(0) Then
                                 DoesModuleNumberExist = False
-                                tempModuleType2 = x(1)
+                                FireModuleType = x(1)
                             End If
                         Next
                         If DoesModuleNumberExist = True Then
@@ -352,9 +352,9 @@ Public Module Showfilereader
 
                     'Test Slats, based on used Modtype.  Code will need to be modified if more slats or modules are added.
                     Try
-                        ' If the module number was not found, tempModuleType2 is empty. Neither
+                        ' If the module number was not found, FireModuleType is empty. Neither
                         ' the slat nor the pin checks then match any case.
-                        Select Case tempModuleType2.ToUpper
+                        Select Case FireModuleType.ToUpper
                             Case "M32"
                                 ' An M32 needs an empty slat field. An M144 takes one letter a–l
                                 ' and an M156 one letter a–m.
@@ -382,7 +382,7 @@ Public Module Showfilereader
                     'Test Pin Values
                     Try
                         tempModulePin = Convert.ToInt32(currentLine(4))
-                        Select Case tempModuleType2.ToUpper
+                        Select Case FireModuleType.ToUpper
                             Case "M32"
                                 If tempModulePin < 1 Or tempModulePin > 32 Then
                                     LineDataValidity = False
@@ -433,7 +433,7 @@ Public Module Showfilereader
                                 ' A repeat of module, slat and pin anywhere earlier in the show is
                                 ' only a warning and leaves isValid alone. A slat longer than one
                                 ' character makes Convert.ToChar throw, which rejects the line.
-                                If Convert.ToInt32(currentLine(2)) = i.ModuleNumber And (Convert.ToChar(currentLine(3).ToLower) = i.Slat Or tempModuleType2.ToUpper = "M32") And Convert.ToInt32(currentLine(4)) = i.Pin Then
+                                If Convert.ToInt32(currentLine(2)) = i.ModuleNumber And (Convert.ToChar(currentLine(3).ToLower) = i.Slat Or FireModuleType.ToUpper = "M32") And Convert.ToInt32(currentLine(4)) = i.Pin Then
 
                                     ErrorList.Add("WARNING on line " & lineNumber & ": This is a repeat cue.  This is allowed, but warning provided in case this was unintentional.")
                                     isWarnings = True
@@ -452,7 +452,7 @@ Public Module Showfilereader
                         tempFireLine.GroupNumber = CInt(currentLine(0))
                         tempFireLine.Caliber = currentLine(1)
                         tempFireLine.ModuleNumber = CByte(currentLine(2))
-                        If tempModuleType2.ToUpper = "M32" Then
+                        If FireModuleType.ToUpper = "M32" Then
                             tempFireLine.Slat = Nothing
                         Else
                             tempFireLine.Slat = currentLine(3).ToLower
@@ -494,7 +494,7 @@ Public Module Showfilereader
                                         'IF THE EXACT SAME PIN OF THE EXACT SAME MODULE GETS A SHOW CUE TWICE AT THE SAME TIME THEN
                                         'GIVE AN ERROR
 
-                                        Select Case tempModuleType2.ToUpper
+                                        Select Case FireModuleType.ToUpper
                                             Case "M32"
                                                 If f.Pin = tempFireLine.Pin Then 'Check if assigning two cues to the same M32 output
                                                     LineDataValidity = False
@@ -572,7 +572,7 @@ Public Module Showfilereader
                     If LineDataValidity = True Then
 
 
-                        Select Case tempModuleType2.ToUpper
+                        Select Case FireModuleType.ToUpper
                             Case "M32"
                                 APEX_Firing_Software.ShowFileModules(CInt(tempFireLine.ModuleNumber)).SetShowFilePin(tempFireLine.Pin, 1)
                                 APEX_Firing_Software.ShowFileModules(CInt(tempFireLine.ModuleNumber)).SetShowPinAreaCaliberEffect(AreaCheck, CaliberCheck, EffectCheck, tempFireLine.Pin, 1)

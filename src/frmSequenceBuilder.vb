@@ -143,7 +143,7 @@ Partial Public Class frmSequenceBuilder
         TrackManualResize = False
     End Sub
 
-    Private Sub Form1_ResizeBegin(sender As Object, e As EventArgs) Handles Me.ResizeBegin
+    Private Sub frmSequenceBuilder_ResizeBegin(sender As Object, e As EventArgs) Handles Me.ResizeBegin
         TrackManualResize = True
     End Sub
 
@@ -446,7 +446,7 @@ Partial Public Class frmSequenceBuilder
         Dim ModNum As Integer
         Dim ModType As String
         Dim ProcessedTag() As String
-        Dim SlatLetter As Integer
+        Dim PinNumber As Integer
         Dim SlatNumber As Integer
         ' The 300-event limit is checked once per click, before any cues are added.
         If SelectedSequence = 0 Then
@@ -476,19 +476,19 @@ Partial Public Class frmSequenceBuilder
         ModNum = SelectedModule
         ModType = APEX_Firing_Software.ConnectedModules(SelectedModule).ModuleType
         ' Field 2 of the tag is the grid column and field 1 is the grid row. A click on "C,5,2"
-        ' gives SlatNumber 2 and SlatLetter 5. SlatLetter 0 means the slat heading row was
+        ' gives SlatNumber 2 and PinNumber 5. PinNumber 0 means the slat heading row was
         ' clicked.
         SlatNumber = ProcessedTag(2)
-        SlatLetter = ProcessedTag(1)
+        PinNumber = ProcessedTag(1)
 
         Select Case APEX_Firing_Software.ConnectedModules(SelectedModule).ModuleType
 
             Case Is = "M156", "M144"
                 ' Prevent processing of clicks on non-existent connections (off screen)
-                If SlatNumber + 1 > tempApex.Pins.GetUpperBound(0) Or SlatLetter > tempApex.Pins.GetUpperBound(1) Then Exit Sub
+                If SlatNumber + 1 > tempApex.Pins.GetUpperBound(0) Or PinNumber > tempApex.Pins.GetUpperBound(1) Then Exit Sub
                 ' Clicking a heading cell adds all 12 pins of that slat in order. With AutoDelay
                 ' on, each pin is followed by a delay, e.g. 24 items per slat.
-                If SlatLetter = 0 Then
+                If PinNumber = 0 Then
                     For TestPin As Integer = 1 To 12
                         ' For some reason the Instance of tempApex.Pins is fixed when the expression is evaluated in the 
                         ' operation so need to evaluate separately to get the right instance to test.
@@ -504,14 +504,14 @@ Partial Public Class frmSequenceBuilder
                         If AutoDelay.Checked Then ButtonAddDelay.PerformClick()
                     Next
                 Else
-                    Dim tempPin As Object = tempApex.Pins(SlatNumber + 1, SlatLetter)
+                    Dim tempPin As Object = tempApex.Pins(SlatNumber + 1, PinNumber)
                     If tempPin.Connected = True Then
-                        PinsPanelArray(SlatNumber, SlatLetter).BackgroundImage = SizedTPScrCnt
+                        PinsPanelArray(SlatNumber, PinNumber).BackgroundImage = SizedTPScrCnt
                     Else
-                        PinsPanelArray(SlatNumber, SlatLetter).BackgroundImage = SizedTPScrNCnt
+                        PinsPanelArray(SlatNumber, PinNumber).BackgroundImage = SizedTPScrNCnt
                     End If
                     ' Create and Process New Button (separate function)
-                    AddNewSeqButton("Fire Event", SelectedModule, ModType, SlatNumber, SlatLetter, 0)
+                    AddNewSeqButton("Fire Event", SelectedModule, ModType, SlatNumber, PinNumber, 0)
                     If AutoDelay.Checked Then ButtonAddDelay.PerformClick()
                 End If
                 UpdateSequenceLabelColor()
@@ -520,15 +520,15 @@ Partial Public Class frmSequenceBuilder
 
                 Dim CalculatedPinNumber As Integer
                 ' Same numbering as DrawModuleDetails. Column 6, row 3 gives (6 - 5) * 8 + 3 = 11.
-                CalculatedPinNumber = (SlatNumber - 5) * 8 + SlatLetter
+                CalculatedPinNumber = (SlatNumber - 5) * 8 + PinNumber
                 If tempApex.Pins(CalculatedPinNumber).Connected = True Then
-                    PinsPanelArray(SlatNumber, SlatLetter).BackgroundImage = SizedTPScrCnt
+                    PinsPanelArray(SlatNumber, PinNumber).BackgroundImage = SizedTPScrCnt
                 Else
-                    PinsPanelArray(SlatNumber, SlatLetter).BackgroundImage = SizedTPScrNCnt
+                    PinsPanelArray(SlatNumber, PinNumber).BackgroundImage = SizedTPScrNCnt
                 End If
 
                 ' Create and Process New Button (separate function)
-                AddNewSeqButton("Fire Event", SelectedModule, ModType, SlatNumber, SlatLetter, 0)
+                AddNewSeqButton("Fire Event", SelectedModule, ModType, SlatNumber, PinNumber, 0)
                 If AutoDelay.Checked Then ButtonAddDelay.PerformClick()
                 UpdateSequenceLabelColor()
 
@@ -990,7 +990,7 @@ Partial Public Class frmSequenceBuilder
         SelectedSequenceEvent = SelectedSequenceEvent + 1
     End Sub
 
-    Public Sub Form1_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Public Sub frmSequenceBuilder_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         ' Process keypresses for Delete, Page Up, Page Down from main form
 
         If (e.KeyCode = Keys.Delete) And (FLPLoadedSequence.ContainsFocus) Then

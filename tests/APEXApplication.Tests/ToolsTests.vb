@@ -144,7 +144,7 @@ Public Class ToolsTests
             Builder.SequenceClickHandler(Builder.FLPSequenceLabels.Controls.Cast(Of Label).First(Function(l) CInt(l.Tag) = 1), EventArgs.Empty)
             Buttons(0).Focus()
             Assert.True(Builder.FLPLoadedSequence.ContainsFocus)
-            Builder.Form1_KeyDown(Builder, New KeyEventArgs(Keys.Next))
+            Builder.frmSequenceBuilder_KeyDown(Builder, New KeyEventArgs(Keys.Next))
         End Using
     End Sub
 
