@@ -197,12 +197,12 @@ Partial Public Class APEX_Firing_Software
         Dim strText As String
         Dim iSlat As Integer
         Dim iPin As Integer
-        Dim SP156 As New Modules.M156
-        Dim SP144 As New Modules.M144
-        Dim SP32 As New Modules.M32
-        Dim CP156 As New Modules.M156
-        Dim CP144 As New Modules.M144
-        Dim CP32 As New Modules.M32
+        Dim SP156 As Modules.M156
+        Dim SP144 As Modules.M144
+        Dim SP32 As Modules.M32
+        Dim CP156 As Modules.M156
+        Dim CP144 As Modules.M144
+        Dim CP32 As Modules.M32
 
         Try
             If ThisShowFile.checkIfValid Then

@@ -191,7 +191,7 @@ Partial Public Class APEX_Firing_Software
                                         'check if the pin location is already in the string:
                                         CurrentPinEffect = ShowFileModules(SelectModule).GetPinEffect(CByte(SelectPin), CByte(SelectSlat))
                                         If Not ComboBoxFilterEffect.Items.Contains(CurrentPinEffect) Then
-                                            ComboBoxFilterEffect.Items.Add(CurrentPinEffect.ToString)
+                                            ComboBoxFilterEffect.Items.Add(CurrentPinEffect)
                                             CurrentPinEffect = ""
                                         End If
                                     End If
@@ -211,9 +211,7 @@ Partial Public Class APEX_Firing_Software
                                         'If not an empty fire cue
                                         'check if the pin location is already in the string:
                                         CurrentPinEffect = ShowFileModules(SelectModule).GetPinEffect(CByte(SelectPin), CByte(SelectSlat))
-                                        ' Items holds Strings, so the ToString here compares the
-                                        ' same value as in the other branches.
-                                        If Not ComboBoxFilterEffect.Items.Contains(CurrentPinEffect.ToString) Then
+                                        If Not ComboBoxFilterEffect.Items.Contains(CurrentPinEffect) Then
                                             ComboBoxFilterEffect.Items.Add(CurrentPinEffect)
                                             CurrentPinEffect = ""
                                         End If
@@ -263,7 +261,7 @@ Partial Public Class APEX_Firing_Software
                                             'check if the pin location is already in the string:
                                             CurrentPinEffect = ShowFileModules(i).GetPinEffect(CByte(SelectPin), CByte(SelectSlat))
                                             If Not ComboBoxFilterEffect.Items.Contains(CurrentPinEffect) Then
-                                                ComboBoxFilterEffect.Items.Add(CurrentPinEffect.ToString)
+                                                ComboBoxFilterEffect.Items.Add(CurrentPinEffect)
                                                 CurrentPinEffect = ""
                                             End If
                                         End If
@@ -282,7 +280,7 @@ Partial Public Class APEX_Firing_Software
                                             'check if the pin location is already in the string:
                                             CurrentPinEffect = ShowFileModules(i).GetPinEffect(CByte(SelectPin), CByte(SelectSlat))
                                             If Not ComboBoxFilterEffect.Items.Contains(CurrentPinEffect) Then
-                                                ComboBoxFilterEffect.Items.Add(CurrentPinEffect.ToString)
+                                                ComboBoxFilterEffect.Items.Add(CurrentPinEffect)
                                                 CurrentPinEffect = ""
                                             End If
                                         End If

@@ -589,7 +589,7 @@ Partial Public Class APEX_Firing_Software
     Private Sub GetCurrentPosition(ByRef CPHours As Integer, ByRef CPMinutes As Integer, ByRef CPSeconds As Integer)
         CPHours = CType(Me.Player.controls.currentPosition, Int64) \ 3600 'Calculate hours in current position
         CPMinutes = CType((Me.Player.controls.currentPosition Mod 3600), Int64) \ 60 'Calculate minutes in current position
-        CPSeconds = CType((Me.Player.controls.currentPosition Mod 3600) Mod 60, Int64) \ 1 'Calculate seconds in current position
+        CPSeconds = CType((Me.Player.controls.currentPosition Mod 3600) Mod 60, Int64) 'Calculate seconds in current position
         'Fixes the rounding error.
         If CPSeconds = 60 Then CPSeconds = 0
         ' Rounding can push minutes to 60 as well as seconds; 3599.6 Mod 3600 rounds to 3600, for

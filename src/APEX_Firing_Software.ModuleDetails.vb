@@ -21,22 +21,9 @@ Partial Public Class APEX_Firing_Software
         ' The panel stays hidden and its layout suspended while up to 13 x 13 cells are changed,
         ' so it is drawn once at the end rather than cell by cell.
         ModuleDetailPanel.SuspendLayout()
-        Dim ModuleType As String = ConnectedModules(ModuleNumber).ModuleType
         ' Declared As Object so Pins can be read as a two-index array for M156 and M144 and as a
         ' one-index array for M32. These member calls are resolved at run time.
-        Dim SelectedModule As Object
-
-        Select Case ModuleType
-            Case Is = "M156"
-                SelectedModule = New Modules.M156
-            Case Is = "M144"
-                SelectedModule = New Modules.M144
-            Case Is = "M32"
-                SelectedModule = New Modules.M32
-            Case Is = "NA"
-                SelectedModule = New Modules.ApexModule
-        End Select
-        SelectedModule = ConnectedModules(ModuleNumber)
+        Dim SelectedModule As Object = ConnectedModules(ModuleNumber)
         Dim ShowFileModule As Object
 
         ' The comparison with the show file applies only to WithScriptCompare. Any other result
@@ -50,12 +37,6 @@ Partial Public Class APEX_Firing_Software
             End If
 
             Select Case ShowFileModules(ModuleNumber).ModuleType
-                Case Is = "M156"
-                    ShowFileModule = New Modules.M156
-                Case Is = "M144"
-                    ShowFileModule = New Modules.M144
-                Case Is = "M32"
-                    ShowFileModule = New Modules.M32
                 Case Is = "NA"
                     ' A show file entry of type NA has no pins to compare, so nothing is drawn.
                     ModuleDetailPanel.ResumeLayout()
@@ -94,20 +75,18 @@ Partial Public Class APEX_Firing_Software
                             End If
                         Next
                     Next
-                    Dim ZeroToUseSlats As Integer
-                    Dim OneToUseSlat As Integer
+                    Dim SlatsToCompare As Integer
 
                     ' Twelve boards are compared when either side is M144. Thirteen are compared
                     ' only when both are M156.
                     If SelectedModule.ModuleType = "M144" Or ShowFileModule.ModuleType = "M144" Then
-                        ZeroToUseSlats = 12
+                        SlatsToCompare = 12
                     ElseIf SelectedModule.ModuleType = "M156" And ShowFileModule.ModuleType = "M156" Then
-                        ZeroToUseSlats = 13
+                        SlatsToCompare = 13
                     End If
-                    OneToUseSlat = 1
                     ' Pins are indexed from board 1, while panel rows start at 0. That is why each
                     ' cell below is written at BoardCounter - 1.
-                    For BoardCounter = OneToUseSlat To ZeroToUseSlats
+                    For BoardCounter = 1 To SlatsToCompare
                         ' The pin count comes from the show file module's second dimension. That
                         ' dimension must not exceed 12, the last panel column.
                         For PinCounter = 1 To ShowFileModule.Pins.GetUpperBound(1)

@@ -8,8 +8,6 @@ Partial Public Class APEX_Firing_Software
     ''' PinsLabelArray need 13 x 13, and SlatHeadingValues needs 13 entries before this runs.
     ''' </summary>
     Private Sub InitializeModuleControls()
-        Dim intY As Integer
-        Dim intX As Integer
         Dim intModuleIndex As Integer
 
         ' Starts in connected-only mode, so DrawModules shows just the connected modules and pin
@@ -39,10 +37,6 @@ Partial Public Class APEX_Firing_Software
             AddHandler ModulePanelArray(intModuleIndex).Click, AddressOf ModuleClickHandler
             AddHandler ModuleLabelArray(intModuleIndex).Click, AddressOf ModuleLabelClickHandler
         Next
-
-
-        intX = (ModuleDetailPanel.Width / 13) - 1
-        intY = (ModuleDetailPanel.Height / 13) - 2
 
         For x As Integer = 0 To 12
             For y As Integer = 0 To 12

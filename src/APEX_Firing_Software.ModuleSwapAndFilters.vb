@@ -7,7 +7,7 @@ Partial Public Class APEX_Firing_Software
     'The purpose of this function is to perform the specified module swap
     'ModANum is the ModNumber Value from the D32AFTXXXX file (not the respective array index)
     'ModBNum is the absolute array index value i.e. Module #4 will be located at index #4 as the array is expanded with each call
-    Private Function ExecuteModSwap(ModANum As String, ModBNum As Integer, ModBType As String)
+    Private Function ExecuteModSwap(ModANum As String, ModBNum As Integer, ModBType As String) As Integer
 
 
         ' Return codes: 3 = same number and same type (nothing changes), 2 = same number retyped
@@ -25,7 +25,7 @@ Partial Public Class APEX_Firing_Software
                 If ModBType = "M144" Then
                     'The Same Module Number was selected, but the Types were different, so Resample values from D32AFTXXX file
                     Dim NewFile As New Modules.M144
-                    Dim OldFile As New Modules.M156         'Used to clone values from selected module
+                    Dim OldFile As Modules.M156         'Used to clone values from selected module
                     ' OldFile is typed M156, so this assignment works only if the module at
                     ' ModANum is an M156 at run time.
                     OldFile = ShowFileModules(ModANum)      'Cast to new cloning variable (bypasses compilation issues)
@@ -45,7 +45,7 @@ Partial Public Class APEX_Firing_Software
                         Dim NewFile As New Modules.M156
                         ' This is the reverse direction. The module at ModANum must be an M144 at
                         ' run time.
-                        Dim OldFile As New Modules.M144         'Used to clone values from selected module
+                        Dim OldFile As Modules.M144         'Used to clone values from selected module
                         OldFile = ShowFileModules(ModANum)      'Cast to new cloning variable (bypasses compilation issues)
                         For i As Integer = 1 To 12
                             For j As Integer = 1 To 12
@@ -61,8 +61,8 @@ Partial Public Class APEX_Firing_Software
                 ' Show file module rows hold the number in (0) and the type in (1). Matching is on
                 ' text, so ModANum must be written exactly as the stored number.
                 For Each thisFile In ThisShowFile.Modules
-                    If thisFile(0).ToString = ModANum Then
-                        thisFile(1) = ModBType.ToString ' Set New D32AFTXXX values
+                    If thisFile(0) = ModANum Then
+                        thisFile(1) = ModBType ' Set New D32AFTXXX values
                     End If
                 Next
 
@@ -87,7 +87,7 @@ Partial Public Class APEX_Firing_Software
 
                     'Update the ModuleNumber entry for the D32AFTXXX file (NOTE that ModuleType does not matter)
                     For Each thisFile In ThisShowFile.Modules
-                        If thisFile(0).ToString = ModANum Then
+                        If thisFile(0) = ModANum Then
                             ' Only the number changes because the type is unchanged.
                             thisFile(0) = ModBNum.ToString ' Set New D32AFTXXX values
                         End If
@@ -98,7 +98,7 @@ Partial Public Class APEX_Firing_Software
                         ' A different number and a different type: the M156 at ModANum becomes an
                         ' M144 at ModBNum.
                         Dim NewFile As New Modules.M144
-                        Dim OldFile As New Modules.M156         'Used to clone values from selected module
+                        Dim OldFile As Modules.M156         'Used to clone values from selected module
                         OldFile = ShowFileModules(ModANum)      'Cast to new cloning variable (bypasses compilation issues)
                         For i As Integer = 1 To 12
                             For j As Integer = 1 To 12
@@ -116,9 +116,9 @@ Partial Public Class APEX_Firing_Software
                             ' Both the number and the type of the matching row are rewritten. If
                             ' the number were changed first in a separate pass, this lookup by the
                             ' old number would find nothing.
-                            If thisFile(0).ToString = ModANum Then ' Locate the D32AFTXXX module to be changed
+                            If thisFile(0) = ModANum Then ' Locate the D32AFTXXX module to be changed
                                 thisFile(0) = ModBNum.ToString ' Set New D32AFTXXX values
-                                thisFile(1) = ModBType.ToString ' Set New D32AFTXXX values
+                                thisFile(1) = ModBType ' Set New D32AFTXXX values
                             End If
                         Next
 
@@ -128,7 +128,7 @@ Partial Public Class APEX_Firing_Software
                             ' A different number and a different type: the M144 at ModANum becomes
                             ' an M156 at ModBNum, with slat 13 unfilled.
                             Dim NewFile As New Modules.M156
-                            Dim OldFile As New Modules.M144         'Used to clone values from selected module
+                            Dim OldFile As Modules.M144         'Used to clone values from selected module
                             OldFile = ShowFileModules(ModANum)      'Cast to new cloning variable (bypasses compilation issues)
                             For i As Integer = 1 To 12
                                 For j As Integer = 1 To 12
@@ -143,9 +143,9 @@ Partial Public Class APEX_Firing_Software
 
                             'Update the ModuleNumber entry for the D32AFTXXX file and ModuleType entry (as the type has been changed to M156)
                             For Each thisFile In ThisShowFile.Modules
-                                If thisFile(0).ToString = ModANum Then ' Locate the D32AFTXXX module to be changed
+                                If thisFile(0) = ModANum Then ' Locate the D32AFTXXX module to be changed
                                     thisFile(0) = ModBNum.ToString ' Set New D32AFTXXX values
-                                    thisFile(1) = ModBType.ToString ' Set New D32AFTXXX values
+                                    thisFile(1) = ModBType ' Set New D32AFTXXX values
                                 End If
                             Next
 

@@ -5,8 +5,6 @@ Partial Public Class APEX_Firing_Software
 
     Private Sub InitializeTouchPanel()
 
-        Dim SlatCount As Integer
-        Dim PinCount As Integer
         Dim Pincounter As Integer
         Dim i As Integer
 
@@ -31,13 +29,6 @@ Partial Public Class APEX_Firing_Software
             AddHandler TPModulePanelArray(ModuleCounter).Click, AddressOf TPModuleClickHandler
             AddHandler TPModuleLabelArray(ModuleCounter).Click, AddressOf TPModuleLabelClickHandler
         Next
-
-        'TPModuleDetails - BEGIN
-        SlatCount = CInt(TPModuleDetailPanel.Width / 13 - 1)
-        ' Sizes are in 13-pixel cells, and CInt rounds the quotient. For example, a height of 200
-        ' gives 200 / 13 - 2 = 13.38, which rounds to 13.
-        PinCount = CInt(TPModuleDetailPanel.Height / 13 - 2)
-
 
         'Add Pins Panels & Labels: (0 to 12 instead of 1 to 12 because each slat has a NCON/Pin0)
         For Slatcounter = 0 To 12
@@ -79,7 +70,7 @@ Partial Public Class APEX_Firing_Software
         For i = 1 To SequencesArray.GetUpperBound(0) - 1
             SequenceLabelArray(i) = New Label
             SequenceLabelArray(i).Font = New Font("Calibri", 9, FontStyle.Regular)
-            SequenceLabelArray(i).Text() = SequencesArray(i).SequenceName
+            SequenceLabelArray(i).Text = SequencesArray(i).SequenceName
             SequenceLabelArray(i).Tag = i
             SequenceLabelArray(i).BorderStyle = BorderStyle.FixedSingle
             SequenceLabelArray(i).Margin = New Padding(2, 2, 2, 2)
@@ -90,7 +81,7 @@ Partial Public Class APEX_Firing_Software
 
             FLPSequenceLabels.Controls.Add(SequenceLabelArray(i))
             AddHandler SequenceLabelArray(i).Click, AddressOf SequenceClickHandler
-            SequencesArray(i).SequenceName = SequenceLabelArray(i).Text()
+            SequencesArray(i).SequenceName = SequenceLabelArray(i).Text
         Next
 
         'TP Firing Sequence Cue Colors
@@ -148,20 +139,14 @@ Partial Public Class APEX_Firing_Software
         'This Sub resets continuity on all pins that should be continuitied for the selected sequence.
 
         Dim i As Integer
-        Dim j, k, PinIndex As Object
+        Dim j, k, PinIndex As Integer
         Dim myModule As Object
 
         For i = 0 To 128
             ' Modules of any other type, including "NA", are not cleared.
             Select Case ConnectedModules(i).ModuleType
                 Case "M156", "M144"
-                    If ConnectedModules(i).ModuleType = "M156" Then
-                        myModule = New M156
-                        myModule = ConnectedModules(i)
-                    Else
-                        myModule = New M144
-                        myModule = ConnectedModules(i)
-                    End If
+                    myModule = ConnectedModules(i)
 
                     For j = 0 To myModule.Pins.GetUpperbound(0)
                         For k = 0 To myModule.Pins.GetUpperbound(1)
@@ -172,7 +157,6 @@ Partial Public Class APEX_Firing_Software
                     Next
 
                 Case "M32"
-                    myModule = New M32
                     myModule = ConnectedModules(i)
 
                     ' M32 pins are cleared from 1 to upper bound - 1, always with 1 as the second
@@ -244,7 +228,7 @@ Partial Public Class APEX_Firing_Software
         End If
 
         ' The Tag was set to the sequence index when the label was created.
-        SelectedSequence = CType(CType(sender, Label).Tag, Integer)
+        SelectedSequence = CType(sender, Label).Tag
         ' This only marks the sequence as firing. No cue is sent from this handler.
         SequencesArray(SelectedSequence).FiringInProgress = True
 
@@ -454,13 +438,13 @@ Partial Public Class APEX_Firing_Software
 
     Public Sub TPModuleClickHandler(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        TPProcessClickedModule(CType(CType(sender, Panel).Tag, String))
+        TPProcessClickedModule(CType(sender, Panel).Tag)
 
     End Sub
 
     Public Sub TPModuleLabelClickHandler(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        TPProcessClickedModule(CType(CType(sender, Label).Tag, String))
+        TPProcessClickedModule(CType(sender, Label).Tag)
 
     End Sub
 
@@ -483,13 +467,13 @@ Partial Public Class APEX_Firing_Software
 
     Public Sub TPPinsClickHandler(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        TPFirePinCue(CType(CType(sender, Panel).Tag, String))
+        TPFirePinCue(CType(sender, Panel).Tag)
 
     End Sub
 
     Public Sub TPPinsLabelClickHandler(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        TPFirePinCue(CType(CType(sender, Label).Tag, String))
+        TPFirePinCue(CType(sender, Label).Tag)
 
     End Sub
 

@@ -24,7 +24,7 @@ Partial Public Class APEX_Firing_Software
         Dim CurrentSlat As Integer, CurrentPin As Integer
         Dim Dialogue As MsgBoxResult
 
-        Dim EventIndex As Object
+        Dim EventIndex As Integer
         Dim FlashLightRed As Boolean
 
 
@@ -373,7 +373,7 @@ Partial Public Class APEX_Firing_Software
                 ComboBoxModBType.Focus()
                 ModBType = ComboBoxModBType.SelectedItem.ToString
                 ' "$" and "," pass the key filter; text that is no number is refused below as 0.
-                If IsNumeric(TextBoxModNumB.Text) Then ModBAddr = TextBoxModNumB.Text.ToString Else ModBAddr = 0
+                If IsNumeric(TextBoxModNumB.Text) Then ModBAddr = TextBoxModNumB.Text Else ModBAddr = 0
 
                 'First, check that input for module address # is valid (between 1 and 128)
                 If ModBAddr < 1 Or ModBAddr > 128 Then

@@ -230,29 +230,7 @@ Partial Public Class APEX_Firing_Software
         ' ---------------------------------------------
         ' ---------------------------------------------
 
-        Dim [Module] As Object = ConnectedModules(ModuleNumber).ModuleType
-
-        Select Case [Module]
-
-            Case "M156"
-
-                [Module] = New Modules.M156
-
-            Case "M144"
-
-                [Module] = New Modules.M144
-
-            Case "M32"
-
-                [Module] = New Modules.M32
-
-            Case "NA"
-
-                [Module] = New Modules.ApexModule
-
-        End Select
-
-        [Module] = ConnectedModules(ModuleNumber)
+        Dim [Module] As Object = ConnectedModules(ModuleNumber)
 
         Dim ModType As Object = [Module].ModuleType
 
@@ -412,9 +390,7 @@ Partial Public Class APEX_Firing_Software
 
                             Else
 
-                                Dim ModPin1 As Object = [Module].Pins(PinNumber)
-
-                                Dim ModPinInSequence As Boolean = ModPin1.InSequence
+                                Dim ModPinInSequence As Boolean = ModPin.InSequence
 
                                 If ModPinInSequence = True Then
 

@@ -338,8 +338,7 @@ Skip:
         ' Address 127 is one below the first module address, 128. Frames are address byte, ">",
         ' command byte.
         TransmitUSB(Chr(127) + ">" + Chr(3))
-        Dim strReadBuffer As String
-        strReadBuffer = ReceiveUSB(0)
+        ReceiveUSB(0)
     End Sub
 
     Public Sub ModulesContinuity()
@@ -444,7 +443,7 @@ Skip:
         End If
     End Function
 
-    Public Function CheckComms()
+    Public Function CheckComms() As Boolean
         'Purpose is to return a boolean value for whether or not there are any communication errors with the USB comms
         strSerialNumber = "                                                                     "
         ' Returns False only when FT_GetStatus itself fails; the queue counts it fills are not
@@ -458,7 +457,7 @@ Skip:
         End If
         Return True
     End Function
-    Public Function PickleSwitchCheck()
+    Public Function PickleSwitchCheck() As Boolean
         Dim intStatus As Integer
         Dim intPinStatus As Integer
         intStatus = FT_GetModemStatus(lngHandle, intPinStatus)

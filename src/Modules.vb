@@ -72,12 +72,9 @@ Public Module Modules
         ''' </summary>
         Public Pins(33) As Pin
         Public Sub New()
-            Dim ThisPin As Pin
             ' Each slot gets its own Pin instance, so per-pin flags are never shared.
             For i As Integer = 0 To 32
-                ThisPin = New Pin
-                Pins(i) = ThisPin
-                ThisPin = Nothing
+                Pins(i) = New Pin
             Next
             ModuleType = "M32"
         End Sub
@@ -163,12 +160,9 @@ Public Module Modules
         ''' </summary>
         Public Pins(12, 12) As Pin
         Public Sub New()
-            Dim ThisPin As Pin
             For j As Integer = 0 To 12
                 For i As Integer = 0 To 12
-                    ThisPin = New Pin
-                    Pins(j, i) = ThisPin
-                    ThisPin = Nothing
+                    Pins(j, i) = New Pin
                 Next
             Next
             ModuleType = "M144"
@@ -265,12 +259,9 @@ Public Module Modules
         ''' </summary>
         Public Pins(13, 12) As Pin
         Public Sub New()
-            Dim ThisPin As Pin
             For j As Integer = 0 To 13
                 For i As Integer = 0 To 12
-                    ThisPin = New Pin
-                    Pins(j, i) = ThisPin
-                    ThisPin = Nothing
+                    Pins(j, i) = New Pin
                 Next
             Next
             ModuleType = "M156"

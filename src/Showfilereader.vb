@@ -217,13 +217,10 @@ Public Module Showfilereader
 
                             Select Case tempModuleType
                                 Case "M32"
-                                    Dim tempM32 As New Modules.M32
                                     ' The slot for this module number holds the module object.
                                     ' Fire lines later set pins on it, and BuildClusterFireString
                                     ' reads its type and pin states.
-                                    APEX_Firing_Software.ShowFileModules(CInt(moduleNumberStr)) = tempM32
-
-                                    tempM32 = Nothing
+                                    APEX_Firing_Software.ShowFileModules(CInt(moduleNumberStr)) = New Modules.M32
 
                                     'Module number and type are stored in 2ple called tempModules,
                                     tempModules(0) = currentLine(1)
@@ -232,10 +229,7 @@ Public Module Showfilereader
                                     Me.Modules.Add(tempModules)
 
                                 Case "M144"
-                                    Dim tempM144 As New Modules.M144
-                                    APEX_Firing_Software.ShowFileModules(CInt(moduleNumberStr)) = tempM144
-
-                                    tempM144 = Nothing
+                                    APEX_Firing_Software.ShowFileModules(CInt(moduleNumberStr)) = New Modules.M144
 
                                     'Module number and type are stored in 2ple called tempModules,
                                     tempModules(0) = currentLine(1)
@@ -244,10 +238,7 @@ Public Module Showfilereader
                                     Me.Modules.Add(tempModules)
 
                                 Case "M156"
-                                    Dim tempM156 As New Modules.M156
-                                    APEX_Firing_Software.ShowFileModules(CInt(moduleNumberStr)) = tempM156
-
-                                    tempM156 = Nothing
+                                    APEX_Firing_Software.ShowFileModules(CInt(moduleNumberStr)) = New Modules.M156
 
                                     'Module number and type are stored in 2ple called tempModules,
                                     tempModules(0) = currentLine(1)

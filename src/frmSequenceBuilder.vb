@@ -62,10 +62,6 @@ Partial Public Class frmSequenceBuilder
 
         Next
 
-        ' Determine initial module detail pin sizing
-        Dim PinWidth As Integer = ModuleDetailPanel.Width / 13 - 1
-        Dim PinHeight As Integer = ModuleDetailPanel.Height / 13 - 2
-
         ' Create pin panel and associated label array values for each pin.   
         For PinCountX As Integer = 0 To 12
             For PinCountY As Integer = 0 To 12
@@ -109,7 +105,7 @@ Partial Public Class frmSequenceBuilder
         ' Create clickable label (tag number is same as Sequence tags) for each sequence (currently populated as empty sequences)
         For SeqCount As Integer = 1 To APEX_Firing_Software.SequencesArray.GetUpperBound(0) - 1
             SequenceLabelArray(SeqCount) = New Label()
-            SequenceLabelArray(SeqCount).Text() = APEX_Firing_Software.SequencesArray(SeqCount).SequenceName
+            SequenceLabelArray(SeqCount).Text = APEX_Firing_Software.SequencesArray(SeqCount).SequenceName
             If APEX_Firing_Software.SequencesArray(SeqCount).NumberofEvents > 0 Then SequenceLabelArray(SeqCount).BackColor = System.Drawing.Color.LawnGreen
             SequenceLabelArray(SeqCount).Tag = SeqCount
             SequenceLabelArray(SeqCount).BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
@@ -456,21 +452,9 @@ Partial Public Class frmSequenceBuilder
             MsgBox("Sequence event limit reached." & vbCrLf & vbCrLf & "Sequences are limited to 300 events each.")
             Exit Sub
         End If
-        Dim tempApex As Object
-        Select Case APEX_Firing_Software.ConnectedModules(SelectedModule).ModuleType
-            Case Is = "M156"
-                tempApex = New Modules.M156
-            Case Is = "M144"
-                tempApex = New Modules.M144
-            Case Is = "M32"
-                tempApex = New Modules.M32
-            Case Is = "NA"
-                tempApex = New Modules.ApexModule
-        End Select
-
-        ' tempApex now refers to the module held in ConnectedModules. Pin reads below see its
-        ' current state, and the instance created above is not kept.
-        tempApex = APEX_Firing_Software.ConnectedModules(SelectedModule)
+        ' tempApex is the module held in ConnectedModules, so pin reads below see its current
+        ' state.
+        Dim tempApex As Object = APEX_Firing_Software.ConnectedModules(SelectedModule)
         ProcessedTag = PanelTag.Split(",")
         ' Process whether click was on a Panel or Button
         ModNum = SelectedModule
