@@ -437,7 +437,7 @@ Partial Public Class APEX_Firing_Software
         TPModuleDetailPanel.SuspendLayout()
 
         ' ********************************************
-        ' Step 1: Moving and resizing the interface pins.
+        ' Moving and resizing the interface pins.
 
         Dim TPPinsPanelWidth As Integer
         Dim TPPinsPanelHeight As Integer
@@ -478,7 +478,7 @@ Partial Public Class APEX_Firing_Software
         ' ********************************************
         ' ********************************************
         ' ********************************************
-        ' Step 2: Need to handle the sizing of the waveform sequencer
+        ' Sizing the sequence label panel
 
         PanelMiddleGroup.MaximumSize = New Size(PanelMiddleGroup.MaximumSize.Width, (Me.Height - 480))
 
