@@ -21,10 +21,6 @@ Partial Public Class APEX_Firing_Software
 
     'Audit types
     Public Const ContinuityOnly As Integer = 0
-    ''' <summary>
-    ''' The audit codes are plain Integers, not an Enum, so a field holding one, such as
-    ''' SelectedContResultType, is not limited to 0 or 1 by the compiler.
-    ''' </summary>
     Public Const WithScriptCompare As Integer = 1
 
     'THIS IS A LIST OF THE ARRAY REFERENCES FOR VARIOUS HARDWARE ARRPARAMETERS
@@ -66,14 +62,7 @@ Partial Public Class APEX_Firing_Software
 
     'DECLARE GLOBAL VARIABLES HERE----------------------------
     Dim TimeSinceLastFire As New System.Diagnostics.Stopwatch
-    ''' <summary>
-    ''' A new Stopwatch starts stopped with zero elapsed. Elapsed keeps adding across Stop and Start
-    ''' until Reset, so a pause can stop it and resume without losing time.
-    ''' </summary>
     Dim TimeTotalFire As New System.Diagnostics.Stopwatch
-    ''' <summary>
-    ''' Dim at class level is Private. These start as False or 0 until the firing code sets them.
-    ''' </summary>
     Dim FiringInProgress As Boolean
     Dim CurrentFrame As Integer
     Dim CurrentCue As Integer
@@ -82,9 +71,6 @@ Partial Public Class APEX_Firing_Software
     Dim FiringComplete As Boolean
     Dim JustFired As Boolean
     Dim PreviousCue As Integer
-    ''' <summary>
-    ''' Byte holds 0 to 255. A larger value raises an overflow error on assignment.
-    ''' </summary>
     Dim SlatNumber As Byte
     Dim FireInfoClearedCue As Integer
     Dim PriorFireClusterDelay As Integer
@@ -154,18 +140,11 @@ Partial Public Class APEX_Firing_Software
     '*********************************************
     'THIS VARIABLE is used to track the CIM connection.
     Private CIMConnected As Boolean
-    ''' <summary>
-    ''' Starts False on every launch and is Public, so code outside this form can read or set it.
-    ''' </summary>
     Public CIMDriverFailed As Boolean = False
 
     '***************FIRE TAB CLUSTER DISPLAY******************
     ' for storing the Show Areas/Cluster Information
     Public ShowAreas As List(Of String)  'Dynamic listing of areas used for clusters
-    ''' <summary>
-    ''' No As clause, so this is Object: it takes any value, calls on it are late-bound, and Option
-    ''' Strict On would reject the declaration.
-    ''' </summary>
     Public ShowCaliber          'Caliber associated with uploaded .shw file
 
     '***************** AUTO SCRIPT VARIABLES AND SCRIPT BOX FIRE VARIABLES *******************
@@ -191,10 +170,6 @@ Partial Public Class APEX_Firing_Software
     Public SizedTPScrCnt As Bitmap
     Public SizedTPScrNCnt As Bitmap
 
-    ''' <summary>
-    ''' Field initializers run before this body, so the module arrays, stopwatches and media players
-    ''' already exist when InitializeComponent runs.
-    ''' </summary>
     Public Sub New()
         InitializeComponent()
     End Sub
@@ -202,11 +177,7 @@ Partial Public Class APEX_Firing_Software
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-        ' The Finally makes sure the base form is disposed even if disposing the components
-        ' throws.
         Try
-            ' When disposing is False the call comes from finalization, and other managed objects
-            ' must not be touched, so components are left alone.
             If disposing AndAlso components IsNot Nothing Then
                 components.Dispose()
             End If
