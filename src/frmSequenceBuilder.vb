@@ -628,8 +628,8 @@ Partial Public Class frmSequenceBuilder
         If DelayUpdateBox.Capture And IsNumeric(DelayUpdateBox.Text) Then
             FLPLoadedSequence.Controls.Item(SelectedSequenceEvent).Text = "Delay: " & DelayUpdateBox.Text & " seconds"
             ' Converted with Visual Basic string-to-Single rules, e.g. "2.5" gives 2.5.
-            Dim tempDouble As Single = DelayUpdateBox.Text
-            APEX_Firing_Software.SequencesArray(SelectedSequence).SequenceEvents.Item(SelectedSequenceEvent).DelayTime = tempDouble
+            Dim NewDelay As Single = DelayUpdateBox.Text
+            APEX_Firing_Software.SequencesArray(SelectedSequence).SequenceEvents.Item(SelectedSequenceEvent).DelayTime = NewDelay
             DelayUpdateBox.Text = ""
             DelayUpdateBox.Capture = False
             DelayUpdateBox.Visible = False
@@ -665,7 +665,7 @@ Partial Public Class frmSequenceBuilder
         ' Clears the sequence list of items if user OK's the action.
         If SelectedSequence = 0 Then Exit Sub
 
-        Dim SeqClearResponse As String
+        Dim SeqClearResponse As MsgBoxResult
         Dim DeleteIndex As Integer = 0
         SeqClearResponse = MsgBox("This will delete the entire sequence.  Continue with sequence deletion?", vbQuestion + vbYesNo, "Delete Sequence?")
         If SeqClearResponse = vbYes Then
@@ -1079,7 +1079,7 @@ Partial Public Class frmSequenceBuilder
 
         If SaveSeqDialogue.ShowDialog() = DialogResult.OK Then
             Dim SeqOutput As New StreamWriter(SaveSeqDialogue.FileName)
-            Dim currSequence = New Sequence
+            Dim currSequence As Sequence
             ' currSequence refers to the stored sequence itself, so the file reflects its current
             ' state.
             currSequence = APEX_Firing_Software.SequencesArray(SelectedSequence)
