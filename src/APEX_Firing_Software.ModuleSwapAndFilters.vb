@@ -5,7 +5,7 @@ Partial Public Class APEX_Firing_Software
     Inherits System.Windows.Forms.Form
 
     'The purpose of this function is to perform the specified module swap
-    'ModANum is the ModNumber Value from the D32AFTXXXX file (not the respective array index)
+    'ModANum is the ModNumber Value from the show file (not the respective array index)
     'ModBNum is the absolute array index value i.e. Module #4 will be located at index #4 as the array is expanded with each call
     Private Function ExecuteModSwap(ModANum As String, ModBNum As Integer, ModBType As String) As Integer
 
@@ -23,7 +23,7 @@ Partial Public Class APEX_Firing_Software
                 ' Only M144 and M156 are resampled here. Both share a 12 x 12 pin block, so that
                 ' block is all that is copied.
                 If ModBType = "M144" Then
-                    'The Same Module Number was selected, but the Types were different, so Resample values from D32AFTXXX file
+                    'The Same Module Number was selected, but the Types were different, so Resample values from show file
                     Dim NewFile As New Modules.M144
                     Dim OldFile As Modules.M156         'Used to clone values from selected module
                     ' OldFile is typed M156, so this assignment works only if the module at
@@ -62,14 +62,14 @@ Partial Public Class APEX_Firing_Software
                 ' text, so ModANum must be written exactly as the stored number.
                 For Each thisFile In ThisShowFile.Modules
                     If thisFile(0) = ModANum Then
-                        thisFile(1) = ModBType ' Set New D32AFTXXX values
+                        thisFile(1) = ModBType ' Set New show file values
                     End If
                 Next
 
                 ' Fire events are not renumbered on this path because the module number stays the
                 ' same. The filter boxes are also not rebuilt.
                 DrawModules()                       'Redraw all modules on the form (since one of the modules has changed type)
-                Return 2                            'Similar type detected, so update ShowFileModules array (Req. resampling from D32AFTXXX)
+                Return 2                            'Similar type detected, so update ShowFileModules array (Req. resampling from show file)
 
             End If
         Else
@@ -85,11 +85,11 @@ Partial Public Class APEX_Firing_Software
                     ' Reversing these two lines would lose the module.
                     ShowFileModules(ModANum) = New Modules.ApexModule
 
-                    'Update the ModuleNumber entry for the D32AFTXXX file (NOTE that ModuleType does not matter)
+                    'Update the ModuleNumber entry for the show file (NOTE that ModuleType does not matter)
                     For Each thisFile In ThisShowFile.Modules
                         If thisFile(0) = ModANum Then
                             ' Only the number changes because the type is unchanged.
-                            thisFile(0) = ModBNum.ToString ' Set New D32AFTXXX values
+                            thisFile(0) = ModBNum.ToString ' Set New show file values
                         End If
                     Next
                 Else
@@ -106,19 +106,19 @@ Partial Public Class APEX_Firing_Software
                             Next
                         Next
 
-                        'Update the ShowFileModules entry, and transfer any data from Modules which were not contained in the D32AFTXXXX file
+                        'Update the ShowFileModules entry, and transfer any data from Modules which were not contained in the show file
                         ShowFileModules(ModBNum) = NewFile
                         'Update the ModuleType in the ShowFileModules array (Note, the base data was transferred on load in FormLoad)
                         ShowFileModules(ModANum) = New Modules.ApexModule
 
-                        'Update the ModuleNumber entry for the D32AFTXXX file and ModuleType entry (as the type has been changed to M144)
+                        'Update the ModuleNumber entry for the show file and ModuleType entry (as the type has been changed to M144)
                         For Each thisFile In ThisShowFile.Modules
                             ' Both the number and the type of the matching row are rewritten. If
                             ' the number were changed first in a separate pass, this lookup by the
                             ' old number would find nothing.
-                            If thisFile(0) = ModANum Then ' Locate the D32AFTXXX module to be changed
-                                thisFile(0) = ModBNum.ToString ' Set New D32AFTXXX values
-                                thisFile(1) = ModBType ' Set New D32AFTXXX values
+                            If thisFile(0) = ModANum Then ' Locate the show file module to be changed
+                                thisFile(0) = ModBNum.ToString ' Set New show file values
+                                thisFile(1) = ModBType ' Set New show file values
                             End If
                         Next
 
@@ -136,16 +136,16 @@ Partial Public Class APEX_Firing_Software
                                 Next
                             Next
 
-                            'Update the ShowFileModules entry, and transfer any data from Modules which were not contained in the D32AFTXXXX file
+                            'Update the ShowFileModules entry, and transfer any data from Modules which were not contained in the show file
                             ShowFileModules(ModBNum) = NewFile
                             'Update the ModuleType in the ShowFileModules array (Note, the base data was transferred on load in FormLoad)
                             ShowFileModules(ModANum) = New Modules.ApexModule
 
-                            'Update the ModuleNumber entry for the D32AFTXXX file and ModuleType entry (as the type has been changed to M156)
+                            'Update the ModuleNumber entry for the show file and ModuleType entry (as the type has been changed to M156)
                             For Each thisFile In ThisShowFile.Modules
-                                If thisFile(0) = ModANum Then ' Locate the D32AFTXXX module to be changed
-                                    thisFile(0) = ModBNum.ToString ' Set New D32AFTXXX values
-                                    thisFile(1) = ModBType ' Set New D32AFTXXX values
+                                If thisFile(0) = ModANum Then ' Locate the show file module to be changed
+                                    thisFile(0) = ModBNum.ToString ' Set New show file values
+                                    thisFile(1) = ModBType ' Set New show file values
                                 End If
                             Next
 
@@ -155,7 +155,7 @@ Partial Public Class APEX_Firing_Software
 
                 End If
 
-                'Adjust the A32FSERIES file to reflect the new Module configuration 
+                'Adjust the show file's fire series to reflect the new Module configuration 
                 For Each thisCluster In ThisShowFile.FireSeries
                     ' Every cue that fired from the old module number now points at the new
                     ' number. This keeps the cue list consistent with the moved module.

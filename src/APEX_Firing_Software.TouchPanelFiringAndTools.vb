@@ -63,7 +63,7 @@ Partial Public Class APEX_Firing_Software
                         ' upper bound of at least 128. Only modules with ContPerformed set are
                         ' disarmed.
                         If ConnectedModules(i).ContPerformed = True Then
-                            'Module/Slat/Pin array has been previously populated from SHW file.  Check Mods #1 -128 for pins connected to floating mod pin
+                            'Module/Slat/Pin array has been previously populated from show file.  Check Mods #1 -128 for pins connected to floating mod pin
                             'And ground them.
                             ThisHardware.DisarmModule(i + 127)
                         End If

@@ -145,7 +145,7 @@ Partial Public Class APEX_Firing_Software
     '***************FIRE TAB CLUSTER DISPLAY******************
     ' for storing the Show Areas/Cluster Information
     Public ShowAreas As List(Of String)  'Dynamic listing of areas used for clusters
-    Public ShowCaliber          'Caliber associated with uploaded .shw file
+    Public ShowCaliber          'Caliber associated with uploaded .sho file
 
     '***************** AUTO SCRIPT VARIABLES AND SCRIPT BOX FIRE VARIABLES *******************
 
