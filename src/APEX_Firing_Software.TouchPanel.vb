@@ -46,8 +46,8 @@ Partial Public Class APEX_Firing_Software
                 ' The tag is SlatHeadingValues(slat), pin and slat joined by commas. For a heading
                 ' "X", pin 3 and slat 2 the tag is "X,3,2". The click handlers pass this string
                 ' unchanged to TPFirePinCue.
-                TPPinsPanelArray(Slatcounter, Pincounter).Tag = SlatHeadingValues(Slatcounter) & "," & Pincounter & "," & Slatcounter 'Tag = Module, Pin, Slat for click handler
-                TPPinsLabelArray(Slatcounter, Pincounter).Tag = SlatHeadingValues(Slatcounter) & "," & Pincounter & "," & Slatcounter 'Tag = Module, Pin, Slat for click handler
+                TPPinsPanelArray(Slatcounter, Pincounter).Tag = SlatHeadingValues(Slatcounter) & "," & Pincounter & "," & Slatcounter 'Tag = Slat letter, Pin, Slat for click handler
+                TPPinsLabelArray(Slatcounter, Pincounter).Tag = SlatHeadingValues(Slatcounter) & "," & Pincounter & "," & Slatcounter 'Tag = Slat letter, Pin, Slat for click handler
                 TPModuleDetailPanel.Controls.Add(TPPinsPanelArray(Slatcounter, Pincounter))
                 TPPinsLabelArray(Slatcounter, Pincounter).Dock = DockStyle.Top
                 TPPinsLabelArray(Slatcounter, Pincounter).TextAlign = ContentAlignment.TopLeft

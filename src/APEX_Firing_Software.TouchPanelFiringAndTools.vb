@@ -19,13 +19,13 @@ Partial Public Class APEX_Firing_Software
 
         Dim RowColumnData As Integer 'Integer which represents row and column data on an Apex module.
         Dim FireModAddrString As String  'Firing commands for firing a pin
-        Dim FireModeString As String
+        Dim FireModType As String
         Dim ModuleNumber As Integer 'Variables used to fire each pin.
         Dim CurrentSlat As Integer, CurrentPin As Integer
         Dim Dialogue As MsgBoxResult
 
         Dim EventIndex As Integer
-        Dim FlashLightRed As Boolean
+        Dim WaitForInterval As Boolean
 
 
         'Fire only if system has been "ARMED" or user clicks "ARM" button after show file is loaded.
@@ -116,12 +116,12 @@ Partial Public Class APEX_Firing_Software
                     'Each event in the sequence it either a fire event or a delay event.
                     If SequencesArray(SequenceIndex).SequenceEvents(EventIndex).EventType = "Fire Event" Then
                         'Event is a fire event.  Fire the event.
-                        FireModeString = SequencesArray(SequenceIndex).SequenceEvents(EventIndex).ModType
+                        FireModType = SequencesArray(SequenceIndex).SequenceEvents(EventIndex).ModType
                         ModuleNumber = SequencesArray(SequenceIndex).SequenceEvents(EventIndex).ModNum
                         CurrentSlat = SequencesArray(SequenceIndex).SequenceEvents(EventIndex).SlatNumber
                         CurrentPin = SequencesArray(SequenceIndex).SequenceEvents(EventIndex).Pin
 
-                        Select Case FireModeString
+                        Select Case FireModType
                             Case "M156", "M144"
                                 'fires 1 pin at a time so we check specific pin addresses highlighted by triggering delay form.
                                 'Setup command strings to fire the approriate Mod/Pin/Slat base on user selection.
@@ -196,9 +196,9 @@ Partial Public Class APEX_Firing_Software
         '****************************Firing Control for Touch Panel Buttons**************************************************
         If 22 < TPTimeSinceLastFire.ElapsedMilliseconds And TPTimeSinceLastFire.ElapsedMilliseconds <= 35 Then
             'Wait until the firing interval has passed.
-            FlashLightRed = True
-            Do While FlashLightRed
-                If TPTimeSinceLastFire.ElapsedMilliseconds > 35 Then FlashLightRed = False
+            WaitForInterval = True
+            Do While WaitForInterval
+                If TPTimeSinceLastFire.ElapsedMilliseconds > 35 Then WaitForInterval = False
             Loop
         End If
 
