@@ -31,7 +31,7 @@ Public Module Showfilereader
         ''' Starts at -1 and is incremented as each cluster is added, so it always indexes the last
         ''' entry of FireSeries.
         ''' </summary>
-        Private LastFireClusteri As Integer = -1
+        Private LastFireClusterIndex As Integer = -1
 
         'Advised (internally, if 'SELF' selected), firing time minimums.  Assumes 'mixed' modules may be present, and will handle each appropriately.
         Const PrimaryModInitialDelay As Integer = 6 'frames: 0 means fire can be sent in same frame as first BD fire protocol.  1 means delay of one frame is required first BD fire protocol, etc.
@@ -465,12 +465,12 @@ Public Module Showfilereader
                         EffectCheck = tempFireLine.Effect
 
                         ' A cue at the same frame as the last stored cue joins the cluster at
-                        ' LastFireClusteri. Only cues with a strictly later frame open a new
+                        ' LastFireClusterIndex. Only cues with a strictly later frame open a new
                         ' cluster.
                         If tempFireLine.FireFrame = LastFireFrame Then 'if firetime does match the last one, add to the current FireCluster
                             ' The cap counts fire events already stored in the cluster. The 21st
                             ' cue at one frame is rejected.
-                            If FireSeries(LastFireClusteri).TotalFireEvents >= ClusterFireEventLimit Then
+                            If FireSeries(LastFireClusterIndex).TotalFireEvents >= ClusterFireEventLimit Then
                                 LineDataValidity = False
                                 CreateError("Error on line " & lineNumber & ": Exceeded limit of " & ClusterFireEventLimit & " modules firing cues at the same Fire Time.")
                                 'check if 'too many events happening in the same frame'
@@ -480,7 +480,7 @@ Public Module Showfilereader
                                 ' module can share a frame. An M144 also requires every such cue
                                 ' to use the same slat. An M156 allows only one cue per frame.
                                 Dim SimultaneousDuplicateCueCount As Integer = 0 'checks if its already happening in the cluster, and within number of simultaneous cues limit
-                                For Each f In FireSeries(LastFireClusteri).FireEvents
+                                For Each f In FireSeries(LastFireClusterIndex).FireEvents
                                     If f.ModuleNumber = tempFireLine.ModuleNumber Then
                                         'IF THE EXACT SAME PIN OF THE EXACT SAME MODULE GETS A SHOW CUE TWICE AT THE SAME TIME THEN
                                         'GIVE AN ERROR
@@ -547,7 +547,7 @@ Public Module Showfilereader
 
                                 tempCluster.FireFrame = tempFireLine.FireFrame
                                 FireSeries.Add(tempCluster)
-                                LastFireClusteri += 1
+                                LastFireClusterIndex += 1
                             End If
 
                             'and lastly verify that this fire line is not past the music end time (if there is music and duration determined).  Otherwise allows input of duplicate lines w/ different times, which would confuse things...
@@ -580,8 +580,8 @@ Public Module Showfilereader
 
                         ' Kept in step with FireEvents.Count, which is what the per-cluster cap
                         ' reads.
-                        FireSeries(LastFireClusteri).TotalFireEvents += 1
-                        FireSeries.Item(LastFireClusteri).FireEvents.Add(tempFireLine) 'put this fire line data in the fire line
+                        FireSeries(LastFireClusterIndex).TotalFireEvents += 1
+                        FireSeries.Item(LastFireClusterIndex).FireEvents.Add(tempFireLine) 'put this fire line data in the fire line
                         LastFireFrame = tempFireLine.FireFrame 'do after current working value 'LastFireFrame' is checked/tested against
 
                     End If
@@ -682,9 +682,9 @@ Public Module Showfilereader
                         ' The slat letter is matched case-insensitively against
                         ' SlatHeadingValues(0..12), and slatbyte is the index + 1. If nothing
                         ' matches, slatbyte stays 0.
-                        For ib As Integer = 0 To 12 Step 1
-                            If String.Compare(i.Slat, APEX_Firing_Software.SlatHeadingValues(ib), True) = 0 Then
-                                slatbyte = ib + 1
+                        For SlatIndex As Integer = 0 To 12 Step 1
+                            If String.Compare(i.Slat, APEX_Firing_Software.SlatHeadingValues(SlatIndex), True) = 0 Then
+                                slatbyte = SlatIndex + 1
                                 Exit For
                             End If
                         Next
@@ -751,9 +751,9 @@ Public Module Showfilereader
 
                         'find what the slat is in terms of what byte/number the slat is 
                         Dim slatbyte As Byte = 0
-                        For ig As Integer = 0 To 12 Step 1
-                            If String.Compare(e.Slat, APEX_Firing_Software.SlatHeadingValues(ig), True) = 0 Then
-                                slatbyte = ig + 1
+                        For SlatIndex As Integer = 0 To 12 Step 1
+                            If String.Compare(e.Slat, APEX_Firing_Software.SlatHeadingValues(SlatIndex), True) = 0 Then
+                                slatbyte = SlatIndex + 1
                                 Exit For
                             End If
                         Next
