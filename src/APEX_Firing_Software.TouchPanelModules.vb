@@ -28,7 +28,7 @@ Partial Public Class APEX_Firing_Software
 
         Dim TPSlat As Integer = CInt(PinData(2))
 
-        Dim ModType As Object = ConnectedModule.ModuleType
+        Dim ModType As String = ConnectedModule.ModuleType
 
         If ModType <> "M156" And ModType <> "M144" Then
 
@@ -232,7 +232,7 @@ Partial Public Class APEX_Firing_Software
 
         Dim [Module] As Object = ConnectedModules(ModuleNumber)
 
-        Dim ModType As Object = [Module].ModuleType
+        Dim ModType As String = [Module].ModuleType
 
         If ModType = "M156" Or ModType = "M144" Then
 

@@ -659,7 +659,7 @@ Public Module Showfilereader
             ''' when no cue in the cluster is enabled.
             ''' </summary>
             Public Function BuildClusterFireString() As String
-                Dim x As String = ""
+                Dim FireString As String = ""
 
                 '''Determine max number of simultaneous pin-cue firings from each module, after ruling out first pin-cue firing in each module (which doesn't require primary delays)
                 'The max simultaneous firings that are assessed delay for are tracked here, broken down by module.  The maximum seen (possibly minus 1, any module's first cue firing does not need 'primary' delay) will be applied as an 'equivalent number of simultaneous primary delays' for the whole cluster.
@@ -741,7 +741,7 @@ Public Module Showfilereader
                             ' Chr(72) Chr(2). Module numbers 1–128 map to 128–255, so the string
                             ' relies on Chr mapping those codes through the current ANSI code
                             ' page.
-                            x = x & Chr(e.ModuleNumber + 127) & Chr(e.Pin + 62) & Chr(2)
+                            FireString = FireString & Chr(e.ModuleNumber + 127) & Chr(e.Pin + 62) & Chr(2)
                         End If
 
                         'REMOVE ONE MODULE'S FIRING COUNT OF THE SAME MODULE NUMBER IF ANY...
@@ -760,7 +760,7 @@ Public Module Showfilereader
 
                         If APEX_Firing_Software.ShowFileModules(e.ModuleNumber).CheckPinEnabled(e.Pin, slatbyte) Then
                             'make 2 bytes which state the slat and the Pin value
-                            x = x & Chr(e.ModuleNumber + 127) & Chr(slatbyte + 74) & Chr(0)
+                            FireString = FireString & Chr(e.ModuleNumber + 127) & Chr(slatbyte + 74) & Chr(0)
 
                             ' The remaining count decides the terminator. While more enabled cues
                             ' for this module are still to come, the pin command ends in Chr(0).
@@ -768,9 +768,9 @@ Public Module Showfilereader
                             ' example, three cues on one M144 give pin commands ending 0, 0, 2 in
                             ' that order.
                             If moduleSimultaneousMaxFiringCountsList(e.ModuleNumber) = 1 Then
-                                x = x & Chr(e.ModuleNumber + 127) & Chr(e.Pin + 62) & Chr(2)
+                                FireString = FireString & Chr(e.ModuleNumber + 127) & Chr(e.Pin + 62) & Chr(2)
                             ElseIf moduleSimultaneousMaxFiringCountsList(e.ModuleNumber) > 1 Then
-                                x = x & Chr(e.ModuleNumber + 127) & Chr(e.Pin + 62) & Chr(0)
+                                FireString = FireString & Chr(e.ModuleNumber + 127) & Chr(e.Pin + 62) & Chr(0)
                             Else
                                 'This code below should never occur without a good programming error.
                                 APEX_Firing_Software.LabelErrorDisplay.Text = "EC: Cue fire duplication detected.  Continuing firing..."
@@ -785,7 +785,7 @@ Public Module Showfilereader
 
                 Next
 
-                Return x
+                Return FireString
             End Function
 
 
