@@ -160,7 +160,7 @@ Partial Public Class APEX_Firing_Software
                     myModule = ConnectedModules(i)
 
                     ' M32 pins are cleared from 1 to upper bound - 1, always with 1 as the second
-                    ' argument, matching how they are set at 232.
+                    ' argument, matching how they are set below.
                     For PinIndex = 1 To myModule.Pins.GetUpperbound(0) - 1
                         ConnectedModules(i).ClearSequencePin(CByte(PinIndex), 1)
                     Next
